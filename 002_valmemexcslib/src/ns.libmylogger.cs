@@ -1,0 +1,74 @@
+using System;
+using System.IO;
+using System.Reflection;
+using log4net;
+using log4net.Appender;
+using log4net.Config;
+using log4net.Layout;
+using log4net.Repository.Hierarchy;
+using log4net.Core;
+
+
+namespace valmemex.cslib {
+    public class MyLogger
+    {
+        private static readonly ILog log = LogManager.GetLogger(MethodBase.GetCurrentMethod().DeclaringType);
+
+        private static string usingLogFile = null;
+
+        private static bool bLoggingEnabled = false;
+
+        public static void UseLogfile( string logFile) {
+            // Only the first file named is used; a call with a different file afterwards is
+            // ignored.
+            if( usingLogFile == null || usingLogFile.Equals(logFile) == true) {
+
+                usingLogFile = logFile;
+
+                Hierarchy h = (Hierarchy)log4net.LogManager.GetRepository();
+                RollingFileAppender roller1 = new RollingFileAppender();
+                roller1.AppendToFile = false;
+                roller1.File = logFile;
+
+                PatternLayout p = new PatternLayout();
+                p.ConversionPattern = "%date [%thread] %message%newline";
+                p.ActivateOptions();
+                roller1.Layout = p;
+                // Size-based rolling keeps the current file plus 5 backups of up to 200MB each, so
+                // at most 6 files.
+                roller1.MaxSizeRollBackups = 5;
+                roller1.MaximumFileSize = "200MB";
+                roller1.RollingStyle = RollingFileAppender.RollingMode.Size;
+                roller1.StaticLogFileName = true;
+                roller1.ActivateOptions();
+                h.Root.AddAppender(roller1);
+
+                // The in-memory appender also keeps every event, alongside the file.
+                MemoryAppender memory = new MemoryAppender();
+                memory.ActivateOptions();
+                h.Root.AddAppender(memory);
+
+                // Messages below Info are dropped; Log writes at Info, so its messages pass.
+                h.Root.Level = Level.Info;
+                h.Configured = true;
+            }
+        }
+
+        public static void SetDebugEnabled(bool flag)
+        {
+            bLoggingEnabled = flag;
+        }
+
+        public static void Log(string msg)
+        {
+            if (bLoggingEnabled == true) {
+                // Logging is set up lazily with the default path the first time it is enabled and
+                // used, unless UseLogfile ran first.
+                if (usingLogFile == null) {
+                    MyLogger.UseLogfile(@"C:\temp\RetireNow.log");
+                }
+                log.Info(msg);
+            }
+        }
+    }
+}

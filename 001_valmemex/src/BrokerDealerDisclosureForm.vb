@@ -16,7 +16,7 @@ Public Class BrokerDealerDisclosureForm
                 AuthVb.AuthHelper.SaveRegistrationInfo(riginfo)
                 AuthVb.AuthHelper.RegisterUser(riginfo)
                 ' This is to refresh all open forms with updated licence info
-                FormManager.StartVerifyingLicenceInBackground()
+                Globals.FormManager.StartVerifyingLicenceInBackground()
             End If
         Else
             MessageBox.Show("You must Accept the EULA to continue", "You must Accept the EULA to continue")

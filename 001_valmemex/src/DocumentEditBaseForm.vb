@@ -48,18 +48,18 @@ Public Class DocumentEditBaseForm
             ' income, 3 income for life. Reordering the tabs breaks this mapping.
             If (i = 0) Then
                 CurTabIndex = i
-                FormManager.SwitchToClientInfo(ActiveDocument.Client)
+                Globals.FormManager.SwitchToClientInfo(ActiveDocument.Client)
             ElseIf (i = 1) Then
                 CurTabIndex = i
-                FormManager.SwitchToIncomeSources()
+                Globals.FormManager.SwitchToIncomeSources()
 
             ElseIf (i = 2) Then
                 CurTabIndex = i
-                FormManager.SwitchToIFAAccount()
+                Globals.FormManager.SwitchToIFAAccount()
             ElseIf (i = 3) Then
                 If HaveAllDataNeededForIncomeForLife() = True Then
                     CurTabIndex = i
-                    FormManager.SwitchToIncomeForLife()
+                    Globals.FormManager.SwitchToIncomeForLife()
                 Else
                     ' CurTabIndex is left unchanged here, so the reset returns to the screen still
                     ' shown.

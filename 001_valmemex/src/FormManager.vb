@@ -240,6 +240,10 @@ Module Globals
 
     Public ActiveChoice As Choice
 
+    ' Read with Date.Parse in the current culture, so written in ISO form that every culture parses.
+    Public Const MIN_DATE_ALLOWED As String = "1900-01-01"
+    Public Const MAX_DATE_ALLOWED As String = "2099-12-31"
+
     ''' <summary>
     ''' Backed by the user setting, so the value lasts across runs only when settings are saved.
     ''' </summary>
@@ -336,7 +340,7 @@ Module Globals
         End Set
     End Property
 
-    Private _MaxBonusPct100 As Double
+    Private _MaxBonusPct100 As Double = 100
     Public Property MaxBonusPct100() As Double
         Get
             Return _MaxBonusPct100
@@ -345,7 +349,7 @@ Module Globals
             _MaxBonusPct100 = value
         End Set
     End Property
-    Private _MaxPayoutPct100 As Double
+    Private _MaxPayoutPct100 As Double = 100
     Public Property MaxPayoutPct100() As Double
         Get
             Return _MaxPayoutPct100
@@ -354,7 +358,7 @@ Module Globals
             _MaxPayoutPct100 = value
         End Set
     End Property
-    Private _MaxCOLAPct100 As Double
+    Private _MaxCOLAPct100 As Double = 100
     Public Property MaxCOLAPct100() As Double
         Get
             Return _MaxCOLAPct100
@@ -363,7 +367,7 @@ Module Globals
             _MaxCOLAPct100 = value
         End Set
     End Property
-    Private _MaxRollupPct100 As Double
+    Private _MaxRollupPct100 As Double = 100
     Public Property MaxRollupPct100() As Double
         Get
             Return _MaxRollupPct100

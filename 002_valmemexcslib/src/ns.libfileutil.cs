@@ -9,7 +9,7 @@ namespace valmemex.cslib
         //---------------------------------
         // This function copies the contents of fromDir into toDir
         public static bool MoveDirectory(string fromDir, string toDir,
-                                        int nSuccess, int nFailed)
+                                        ref int nSuccess, ref int nFailed)
         {
             nSuccess = 0;
             nFailed = 0;

@@ -26,6 +26,16 @@ Partial Friend NotInheritable Class MySettings
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono writes a setting still at its default as a blank value, which the next start reads back;
+    ''' storing each value before the save keeps the defaults.
+    ''' </summary>
+    Private Sub MySettings_SettingsSaving(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.SettingsSaving
+        For Each p As Global.System.Configuration.SettingsProperty In Me.Properties
+            Me(p.Name) = Me(p.Name)
+        Next
+    End Sub
+
     Public Shared ReadOnly Property [Default]() As MySettings
         Get
             ' Double-checked lock: the Shutdown handler is attached exactly once, however many
@@ -374,6 +384,8 @@ Public Class MySettings
 
             If myInstallDir.StartsWith("file:\") Then
                 myInstallDir = myInstallDir.Substring(6)
+            ElseIf myInstallDir.StartsWith("file:") Then
+                myInstallDir = myInstallDir.Substring(5)
             End If
 
             Dim retInstallDir As String

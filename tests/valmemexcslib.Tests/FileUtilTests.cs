@@ -1,0 +1,29 @@
+using System.IO;
+using Xunit;
+
+namespace valmemex.cslib.Tests
+{
+    public class FileUtilTests
+    {
+        [Fact]
+        public void MoveDirectory_CopiesTreeAndReportsCounts()
+        {
+            string root = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
+            string from = Path.Combine(root, "from"), to = Path.Combine(root, "to");
+            Directory.CreateDirectory(Path.Combine(from, "sub"));
+            File.WriteAllText(Path.Combine(from, "a.txt"), "a");
+            File.WriteAllText(Path.Combine(from, "sub", "b.txt"), "b");
+            Directory.CreateDirectory(to);
+            File.WriteAllText(Path.Combine(to, "a.txt"), "already there");
+            int ok = -1, failed = -1;
+
+            bool allCopied = FileUtil.MoveDirectory(from, to, ref ok, ref failed);
+
+            Assert.False(allCopied);
+            Assert.Equal(1, ok);
+            Assert.Equal(1, failed);
+            Assert.Equal("b", File.ReadAllText(Path.Combine(to, "sub", "b.txt")));
+            Directory.Delete(root, true);
+        }
+    }
+}

@@ -677,9 +677,13 @@ Public Class GUIUtil
 
         'TheForm
         For Each TheSubForm In TheForm.Controls
+            ' Mono's ErrorProvider adds an icon window beside each control it is asked about;
+            ' asking about that window would add another, without end.
+            If TheSubForm.GetType().DeclaringType Is GetType(ErrorProvider) Then Continue For
             ' A control with children is searched instead of checked, so an error set on a panel
             ' or group box itself is not counted. TheErrorProvider must not be Nothing here.
-            If TheSubForm.HasChildren Then
+            ' An empty tab page is searched too: Mono cannot put an icon window in a tab control.
+            If TheSubForm.HasChildren OrElse TypeOf TheSubForm Is TabPage Then
                 NumErrors = NumErrors + NumErrorsOnForm(TheSubForm, TheErrorProvider)
             Else
                 ' Len of Nothing is 0, so a control with no error text counts as clean.

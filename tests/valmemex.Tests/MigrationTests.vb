@@ -90,18 +90,35 @@ Public Class MigrationTests
     End Sub
 
     <Fact>
+    Public Sub UnreadableDatabaseIsReportedAndKeptForTheNextStart()
+        Dim DbFile As String = Path.Combine(Path.GetTempPath(), "bad-" & Guid.NewGuid.ToString("N") & ".s3db")
+        File.WriteAllText(DbFile, "not a database")
+        Try
+            WithoutMigratedFolder(
+                Sub()
+                    Dim Shown As List(Of String) = CloseMessageBoxesDuring(Sub() OptionsForm.DoMigrationToV3(Nothing, DbFile))
+                    Assert.Single(Shown)
+                    Assert.True(File.Exists(DbFile))
+                    Assert.False(Directory.Exists(MySettings.MigratedResultsDir))
+                End Sub)
+        Finally
+            File.Delete(DbFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OptionsScreenSavesTheDebugLogFile()
         Dim Before As String = MySettings.DebugFilename
         Dim Wanted As String = Path.Combine(Path.GetTempPath(), "options-" & Guid.NewGuid.ToString("N") & ".log")
         Try
             Using Screen As New OptionsForm
                 Screen.Show()
-                Screen.Controls.Find("txtDebugFilename", True)(0).Text = Wanted
-                CType(Screen.Controls.Find("btnSave", True)(0), Button).PerformClick()
+                Screen.txtDebugFilename.Text = Wanted
+                Screen.btnSave.PerformClick()
             End Using
-            Using Screen As New OptionsForm
-                Assert.Equal(Wanted, Screen.Controls.Find("txtDebugFilename", True)(0).Text)
-            End Using
+            ' Read back from the saved file.
+            valmemex.My.MySettings.Default.Reload()
+            Assert.Equal(Wanted, MySettings.DebugFilename)
         Finally
             MySettings.DebugFilename = Before
         End Try

@@ -579,7 +579,7 @@ Public Class ClientInfoForm
     ''' When txtDob parses, the age is recomputed from the picked date. Writing the combo text
     ''' raises its TextChanged, which runs the dispatcher and moves the form to EditingForm.
     ''' </summary>
-    Private Sub dtpRetirementDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpRetirementDate.ValueChanged, dtpSRetirementDate.ValueChanged
+    Private Sub dtpRetirementDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If GUIUtil.isDateStringValid(Me.txtDob.Text) Then
             'Update the age
             Me.cbRetirementAge.Text = GUIUtil.CalcAgeAt(Me.dtpRetirementDate.Value, Me.txtDob.Text)
@@ -598,7 +598,7 @@ Public Class ClientInfoForm
     ''' This mirrors the client handler for the spouse. When txtSDob is empty or does not parse,
     ''' only the buttons are refreshed.
     ''' </summary>
-    Private Sub dtpSRetirementDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpRetirementDate.ValueChanged, dtpSRetirementDate.ValueChanged
+    Private Sub dtpSRetirementDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If GUIUtil.isDateStringValid(Me.txtSDob.Text) Then
             'Update the age
             Me.cbSRetirementAge.Text = GUIUtil.CalcAgeAt(Me.dtpSRetirementDate.Value, Me.txtSDob.Text)

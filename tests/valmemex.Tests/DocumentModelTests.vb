@@ -2,7 +2,6 @@ Imports System.IO
 Imports valmemex
 Imports valmemex.Entities
 
-' Globals.ActiveDocument is shared by AccountCalc, so these run in one class (xunit runs them in turn).
 Public Class DocumentModelTests
 
     Private Shared Function NewDoc() As DocWithChoices
@@ -19,6 +18,7 @@ Public Class DocumentModelTests
     Private Shared Function SavedAndOpened(fromFolder As Boolean) As DocWithChoices
         ' Not through MySettings.CurrentDocPath's setter: its Settings.Save under Mono writes every
         ' setting not yet read as empty, which later runs read back.
+        Dim oldPath As String = valmemex.My.MySettings.Default.Doc_Path
         valmemex.My.MySettings.Default.Doc_Path = Path.Combine(Path.GetTempPath(), "docmodel-" & Guid.NewGuid().ToString("N"))
         Dim doc As DocWithChoices = NewDoc()
         doc.ActiveChoice.Accounts.Add(New IncomeSourceAccount(2030) With {.Owner = "Ann Lee", .Source = "Pension", .AnnualAmount = 12000, .COLAFlag = True, .COLAPct = 0.02})
@@ -29,6 +29,7 @@ Public Class DocumentModelTests
         Assert.False(doc.IsNew)
         Dim opened As DocWithChoices = DocWithChoices.OpenDocument(If(fromFolder, Path.GetDirectoryName(doc.FilePath), doc.FilePath), False)
         Directory.Delete(MySettings.CurrentDocPath, True)
+        valmemex.My.MySettings.Default.Doc_Path = oldPath
         Return opened
     End Function
 

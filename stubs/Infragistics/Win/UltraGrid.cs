@@ -57,6 +57,7 @@ namespace Infragistics.Win.UltraWinGrid
         internal int Quiet;
         bool _colMovePending, _stylesDirty = true;
         Point _lastMouse;
+        UltraGridColumn _dragCol;
 
         public UltraGrid()
         {
@@ -121,6 +122,15 @@ namespace Infragistics.Win.UltraWinGrid
                 BeginInvoke((Action)(() => { _colMovePending = false; AfterColPosChanged?.Invoke(this, new AfterColPosChangedEventArgs()); }));
             };
             View.MouseMove += (s, e) => _lastMouse = e.Location;
+            // Dragging a header onto another one moves the column to that place (Mono's view does not drag columns).
+            View.MouseDown += (s, e) => _dragCol = HeaderAt(e.Location);
+            View.MouseUp += (s, e) =>
+            {
+                var col = _dragCol; var target = HeaderAt(e.Location); _dragCol = null;
+                if (col == null || target == null || target == col || !View.AllowUserToOrderColumns) return;
+                col.Header.VisiblePosition = target.Header.VisiblePosition;
+                AfterColPosChanged?.Invoke(this, new AfterColPosChangedEventArgs());
+            };
             View.MouseClick += (s, e) => OnMouseClick(e);
             Controls.Add(View);
         }
@@ -154,6 +164,12 @@ namespace Infragistics.Win.UltraWinGrid
 
         public void BeginInit() { }
         public void EndInit() => ApplySettings();
+
+        UltraGridColumn HeaderAt(Point p)
+        {
+            var h = View.HitTest(p.X, p.Y);
+            return h.Type == DataGridViewHitTestType.ColumnHeader && h.ColumnIndex >= 0 ? (UltraGridColumn)View.Columns[h.ColumnIndex].Tag : null;
+        }
 
         internal UltraGridCell CellAt(int row, int col) => _rows[row].Cells.Get((UltraGridColumn)View.Columns[col].Tag);
 

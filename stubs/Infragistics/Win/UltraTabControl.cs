@@ -163,11 +163,11 @@ namespace Infragistics.Win.UltraWinTabControl
         internal void SetSelected(UltraTab tab, bool removing)
         {
             if (tab == _selected && !removing) return;
-            if (tab != null)
+            if (tab != null && !removing)   // a removal selects the next tab without asking
             {
                 var e = new ActiveTabChangingEventArgs(tab);
                 ActiveTabChanging?.Invoke(this, e);
-                if (e.Cancel) { if (removing) _selected = null; Invalidate(); return; }
+                if (e.Cancel) { Invalidate(); return; }
             }
             _selected = tab;
             if (tab != null) EnsureVisible(tab);

@@ -82,7 +82,7 @@ Public Class IncomeFromAssetUC
         AddHandler cbCOLAPct.Validating, AddressOf MyTextValidatingDispatcher
 
         'form fields initialized
-        ErrorProvider1.BlinkRate = 0
+        ' NeverBlink alone stops the blinking; a BlinkRate of 0 makes Mono throw on every SetError.
         ErrorProvider1.BlinkStyle = ErrorBlinkStyle.NeverBlink
     End Sub 'New
 #End Region
@@ -347,7 +347,7 @@ Public Class IncomeFromAssetUC
         ValidateFieldHandler(cbBonus, False)
         ' only validate pct if flag enabled
         If YesNo2Db(cbBonus.Text) Then
-            ValidateFieldHandler(cbBonusPct.Text, False)
+            ValidateFieldHandler(cbBonusPct, False)
         Else
             ErrorProvider1.SetError(cbBonusPct, Nothing)
         End If

@@ -368,6 +368,7 @@ Public Class IncomeFromAssetsForm
                 ' Setting Selected raises SelectionChanged. When called from the move buttons no
                 ' event is in progress, so that handler picks up the moved account and
                 ' DisplayAccount re-evaluates the up/down buttons.
+                Me.dgvAccountList.ClearSelection()     ' Mono keeps the other rows selected despite MultiSelect = False
                 Me.dgvAccountList.Rows(ix).Selected = True
             End If
         Next
@@ -420,6 +421,7 @@ Public Class IncomeFromAssetsForm
                 If nextAcctId = Me._selectedIfaAcct.IFAAccount_ID Then
                     Me._selectedIfaAcct = DisplayAccount
                     Me._selectedDgvIdx = ix
+                    Me.dgvAccountList.ClearSelection()     ' Mono keeps the other rows selected despite MultiSelect = False
                     Me.dgvAccountList.Rows(ix).Selected = True
                     Exit For
                 End If

@@ -233,6 +233,7 @@ Public Class IncomeSourcesForm
                     ' Row index and list index are the same, because the grid is rebuilt from
                     ' Accounts in order and its columns cannot be sorted.
                     _choice.Accounts.RemoveAt(_dgvSelectedRowIdx)
+                    _document.Save()
                     Dim newDgvSelectedRowIdx As Integer = _dgvSelectedRowIdx
                     ' After removing the last entry, the selection moves up one. For example,
                     ' deleting row 2 of 3 selects row 1. If the only entry is deleted, the index

@@ -1,6 +1,9 @@
 using System.Windows.Forms;
 using Xunit;
 
+// WinForms starts up once per process; tests that build controls on two threads at once can race it.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace valmemex.cslib.Tests
 {
     public class ComboTests

@@ -106,7 +106,8 @@ Namespace Entities
                 Using writer As New StreamWriter(FilePathAndName)
                     serializer.Serialize(writer, Me)
                 End Using
-                If FilePath IsNot Nothing AndAlso FilePath <> FilePathAndName AndAlso File.Exists(FilePath) Then
+                ' As full paths: CurrentDocPath is joined with "\", which Mono maps, while an opened path has "/".
+                If FilePath IsNot Nothing AndAlso Path.GetFullPath(FilePath) <> Path.GetFullPath(FilePathAndName) AndAlso File.Exists(FilePath) Then
                     File.Delete(FilePath)
                 End If
                 FilePath = FilePathAndName

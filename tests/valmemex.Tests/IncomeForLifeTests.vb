@@ -1,6 +1,5 @@
 Imports System.Drawing
 Imports System.IO
-Imports System.Globalization
 Imports valmemex
 Imports valmemex.Entities
 Imports Infragistics.Win.UltraWinGrid
@@ -35,14 +34,10 @@ Public Class IncomeForLifeTests
     Private Shared Sub WithReport(doc As DocWithChoices, tabsEnabled As Boolean, check As Action(Of IncomeForLifeForm))
         Dim oldDocPath As String = valmemex.My.MySettings.Default.Doc_Path
         Dim docPath As String = Path.Combine(Path.GetTempPath(), "ifl-" & Guid.NewGuid().ToString("N"))
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
-        valmemex.My.MySettings.Default.Doc_Path = docPath
-        AuthVb.AuthHelper.SaveRegistrationInfo(New cslib.Auth.RegistrationInfo With {.EULA_Accepted = True, .Email = "jane@example.com", .BrokerDealer = "BD Inc", .RIA_Name = "RIA LLC"})
-        AuthVb.AuthHelper.SaveAuthInfo(New cslib.Auth.AuthInfo With {.GoodUntilDateTime = Now.AddDays(1), .NextAuthDateTime = Now.AddDays(1), .TabsEnabled = tabsEnabled})
+        LetInBehindTheLicence(docPath, tabsEnabled)
         Try
             Globals.ActiveDocument = doc
             doc.Save()
-            Globals.FormManager = New FormManager(New LauncherForm)
             Globals.FormManager.SwitchToIncomeForLife()
             Dim f As IncomeForLifeForm = Application.OpenForms.OfType(Of IncomeForLifeForm).Single()
             Application.DoEvents()
@@ -140,10 +135,6 @@ Public Class IncomeForLifeTests
             End Sub)
     End Sub
 
-    ' Raises a control's mouse or key event as the user's action would.
-    Private Shared Sub Raise(c As Control, handler As String, e As EventArgs)
-        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
-    End Sub
 
     Private Shared Sub Drag(c As Control, fromPt As Point, toPt As Point, Optional button As MouseButtons = MouseButtons.Left)
         Raise(c, "OnMouseDown", New MouseEventArgs(button, 1, fromPt.X, fromPt.Y, 0))

@@ -1,6 +1,4 @@
-Imports System.Globalization
 Imports System.IO
-Imports System.Reflection
 Imports valmemex
 Imports valmemex.Entities
 
@@ -16,13 +14,8 @@ Public Class IncomeScreensTests
     Private ReadOnly _oldDocPath As String = valmemex.My.MySettings.Default.Doc_Path
 
     Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
-        AuthVb.AuthHelper.SaveRegistrationInfo(New cslib.Auth.RegistrationInfo With {.EULA_Accepted = True, .FirstName = "Tess", .LastName = "Tester", .Email = "tess@localhost"})
-        AuthVb.AuthHelper.SaveAuthInfo(New cslib.Auth.AuthInfo("tess@localhost", "") With {.GoodUntilDateTime = Now.AddDays(30), .NextAuthDateTime = Now.AddDays(1)})
         ' Joined with "\" as the default document folder is (MONO_IOMAP maps it).
-        valmemex.My.MySettings.Default.Doc_Path = _docDir & "\docs"
-        Globals.ColorManager = New cslib.ColorManagerUC
-        Globals.FormManager = New FormManager(New LauncherForm)
+        LetInBehindTheLicence(_docDir & "\docs")
         Globals.FormManager.SwitchToMainForm()
         Dim doc As New DocWithChoices
         Client.CreateClient(doc)
@@ -46,10 +39,6 @@ Public Class IncomeScreensTests
         Directory.Delete(MySettings.CurrentDocPath, True)
         If Directory.Exists(_docDir) Then Directory.Delete(_docDir)
         valmemex.My.MySettings.Default.Doc_Path = _oldDocPath
-    End Sub
-
-    Private Shared Sub Raise(target As Control, onEvent As String, args As EventArgs)
-        target.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
     Private Shared Function Saved() As Choice

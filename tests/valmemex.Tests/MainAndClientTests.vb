@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports System.IO
 Imports System.Reflection
 Imports valmemex
@@ -15,12 +14,7 @@ Public Class MainAndClientTests
     Private ReadOnly _docDir As String = Path.Combine(Path.GetTempPath(), "mainclient-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
-        AuthVb.AuthHelper.SaveRegistrationInfo(New cslib.Auth.RegistrationInfo With {.EULA_Accepted = True, .FirstName = "Tess", .LastName = "Tester", .Email = "tess@localhost"})
-        AuthVb.AuthHelper.SaveAuthInfo(New cslib.Auth.AuthInfo("tess@localhost", "") With {.GoodUntilDateTime = Now.AddDays(30), .NextAuthDateTime = Now.AddDays(1)})
-        valmemex.My.MySettings.Default.Doc_Path = _docDir
-        Globals.ColorManager = New cslib.ColorManagerUC
-        Globals.FormManager = New FormManager(New LauncherForm)
+        LetInBehindTheLicence(_docDir)
         Globals.FormManager.SwitchToMainForm()
     End Sub
 
@@ -29,11 +23,6 @@ Public Class MainAndClientTests
         Globals.FormManager.SwitchToMainForm()
         Globals.FormManager.MainForm.Hide()
         Directory.Delete(_docDir, True)
-    End Sub
-
-    ' Raises a control's event as a user's action would (Activated, DoubleClick, MouseClick).
-    Private Shared Sub Raise(target As Control, onEvent As String, args As EventArgs)
-        target.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
     Private Shared Sub ClickTab(screen As DocumentEditBaseForm, index As Integer)

@@ -28,6 +28,26 @@ Public Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Starts the program's screens as they are once the licence check has let the user in, with a
+    ''' saved, current licence and the documents kept in docPath.
+    ''' </summary>
+    Public Sub LetInBehindTheLicence(docPath As String, Optional tabsEnabled As Boolean = False)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        valmemex.My.MySettings.Default.Doc_Path = docPath
+        AuthVb.AuthHelper.SaveRegistrationInfo(New cslib.Auth.RegistrationInfo With {.EULA_Accepted = True, .FirstName = "Tess", .LastName = "Tester", .Email = "tess@localhost", .BrokerDealer = "BD Inc", .RIA_Name = "RIA LLC"})
+        AuthVb.AuthHelper.SaveAuthInfo(New cslib.Auth.AuthInfo("tess@localhost", "") With {.GoodUntilDateTime = Now.AddDays(30), .NextAuthDateTime = Now.AddDays(1), .TabsEnabled = tabsEnabled})
+        Globals.ColorManager = New cslib.ColorManagerUC
+        Globals.FormManager = New FormManager(New LauncherForm)
+    End Sub
+
+    ''' <summary>
+    ''' Raises a control's event (OnActivated, OnMouseDown, ...) as the user's action would.
+    ''' </summary>
+    Public Sub Raise(target As Control, onEvent As String, args As EventArgs)
+        target.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>
     ''' Lets the form's events run until the condition holds or the time is up.
     ''' </summary>
     Public Function PumpUntil(condition As Func(Of Boolean), Optional seconds As Integer = 20) As Boolean

@@ -281,15 +281,18 @@ Public Class ClientInfoForm
             Me.lblSpouseAge.Text = GUIUtil.CalcAge(Client.SpouseInfo.DOB)
         Else
             Me.txtSDob.Text = ""
+            GUIUtil.ClearError(Me.txtSDob, Me.ErrorProvider1)
         End If
         If Client.SpouseInfo.RetirementAge > 0 And Client.SpouseInfo.DOB IsNot Nothing Then
             Me.dtpSRetirementDate.Value = Client.SpouseInfo.RetirementDate
             Me.cbSRetirementAge.Text = Client.SpouseInfo.RetirementAge.ToString
+            GUIUtil.ClearError(Me.cbSRetirementAge, Me.ErrorProvider1)
         Else
             Me.dtpSRetirementDate.Value = New DateTime(Now.Year + 10, Now.Month, Now.Day)
             ' An empty spouse age is saved as 0. That is the same value the RetirementAge > 0 test
             ' treats as "none" on the next load.
             Me.cbSRetirementAge.Text = ""
+            GUIUtil.ClearError(Me.cbSRetirementAge, Me.ErrorProvider1)
         End If
 
         Me.txtComment.Text = Client.Comment

@@ -75,9 +75,6 @@ Public Class FormManager
     End Sub
 
     Public Sub SwitchToOptions()
-        ' Clearing the field first makes the test below always pass, so each call builds a new
-        ' OptionsForm.
-        _optionsForm = Nothing
         If _OptionsForm Is Nothing Then
             RemeberResizeValues = False
             _OptionsForm = New OptionsForm
@@ -113,6 +110,10 @@ Public Class FormManager
         If _BrokerDealerDisclosureForm IsNot Nothing Then
             _BrokerDealerDisclosureForm.Close()
             _BrokerDealerDisclosureForm = Nothing
+        End If
+        If _optionsForm IsNot Nothing Then
+            _optionsForm.Close()
+            _optionsForm = Nothing
         End If
         ClosingDocumentFlag = False
     End Sub

@@ -19,7 +19,13 @@ Public Class OptionsForm
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' The document folder setter also clears the sub-folder, so it is only written when changed.
-        If txtDocPath.Text <> MySettings.CurrentDocPath Then MySettings.CurrentDocPath = txtDocPath.Text
+        ' An empty box is no folder: the setting keeps, or goes back to, "(default)".
+        If txtDocPath.Text.Trim = "" Then
+            If My.Settings.Doc_Path.Trim <> "(default)" Then MySettings.CurrentDocPath = "(default)"
+        ElseIf txtDocPath.Text <> MySettings.CurrentDocPath Then
+            MySettings.CurrentDocPath = txtDocPath.Text
+        End If
+        GUIUtil.CreateDirIfNecessary(MySettings.CurrentDocPath)
         ' Each setter below calls My.Settings.Save.
         MySettings.CurrentAppColorsPath = txtColorsPath.Text
         MySettings.DebugFilename = txtDebugFilename.Text

@@ -64,7 +64,7 @@ Public Class IncomeForLifeTests
 
     ' The texts of one year's row, in column order.
     Private Shared Function YearRow(f As Form, yr As Integer) As String()
-        Return Grid(f).Rows(yr - Y + 1).Cells.Select(Function(c) c.Text).ToArray()
+        Return Grid(f).Rows.Single(Function(r) r.Cells(0).Text = CStr(yr)).Cells.Select(Function(c) c.Text).ToArray()
     End Function
 
     <Fact>
@@ -97,9 +97,13 @@ Public Class IncomeForLifeTests
 
     <Fact>
     Public Sub SpouseDiesAndHisSocialSecurityAndPensionShareStopFromThatYear()
-        WithReport(NewDoc(), True,
+        Dim doc As DocWithChoices = NewDoc()
+        ' His Social Security began last year, so the model starts then.
+        doc.ActiveChoice.Accounts(1).StartYear = Y - 1
+        WithReport(doc, True,
             Sub(f)
                 f.cbSpouseDiesAtAge.selectAge(70)
+                Assert.Equal(Y + 2, f.cbSpouseDiesAtAge.Year)
                 Assert.True(f.rbSpouseDies.Checked)
                 Assert.Equal("Report scenario is Bob Lee dies at age 70", Find(Of Control)(f, "headerEditor2").Text)
                 Assert.Equal({CStr(Y + 1), "67", "69", "$0", "$10,000", "$12,240", "$5,000", "$27,240"}, YearRow(f, Y + 1))
@@ -123,7 +127,7 @@ Public Class IncomeForLifeTests
     End Sub
 
     <Fact>
-    Public Sub CommentTypedInTheFirstRowGoesToItsAccount()
+    Public Sub CommentTypedInTheFirstRowGoesToItsAccountAndAmountsRefuseTyping()
         WithReport(NewDoc(), True,
             Sub(f)
                 Dim v As DataGridView = View(f)
@@ -132,6 +136,11 @@ Public Class IncomeForLifeTests
                 v.EditingControl.Text = "half to Ann"
                 v.EndEdit()
                 Assert.Equal("half to Ann", Globals.ActiveDocument.ActiveChoice.Accounts(2).IncomeForLifeComment)
+                ' An amount cell refuses a typed key.
+                v.CurrentCell = v(4, 2)
+                Dim key As Object() = {Message.Create(v.Handle, &H100, New IntPtr(Keys.D9), IntPtr.Zero)}
+                v.GetType().GetMethod("ProcessKeyEventArgs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v, key)
+                Assert.False(v.IsCurrentCellInEditMode)
             End Sub)
     End Sub
 

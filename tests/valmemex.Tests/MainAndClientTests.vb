@@ -102,9 +102,11 @@ Public Class MainAndClientTests
                       saved.Client.Comment, saved.Client.ChkLstAnnuityStatements.ToString()})
 
         screen.txtFirstName.Text = "Annie"
+        screen.cbSRetirementAge.Text = "abc"
         Assert.False(screen.btnClose.Enabled)
         screen.btnCancel.PerformClick()
         Assert.Equal("Ann", screen.txtFirstName.Text)
+        Assert.Equal("", screen.ErrorProvider1.GetError(screen.cbSRetirementAge))
         screen.btnClose.PerformClick()
         Assert.True(Globals.FormManager.IsOnMainForm())
     End Sub
@@ -141,7 +143,8 @@ Public Class MainAndClientTests
         Globals.FormManager.SwitchToClientInfo(DocWithChoices.OpenDocument(Path.Combine(_docDir, "Ann Lee"), False).Client)
         Dim screen As ClientInfoForm = ShownClientScreen()
 
-        screen.txtFirstName.Text = "Annie"
+        ' A spouse's first name without a date of birth is an error until Cancel.
+        screen.txtSFirstName.Text = "Bob"
         ' Mono paints a message box's text, so only its caption can be read back.
         Assert.Single(CloseMessageBoxesDuring(Sub() ClickTab(screen, 1)))
         Assert.True(screen.Visible)
@@ -185,6 +188,7 @@ Public Class MainAndClientTests
         ShownClientScreen().CloseCurrentDocumentToolStripMenuItem.PerformClick()
         Assert.True(Globals.FormManager.IsOnMainForm())
         Assert.Empty(Application.OpenForms.OfType(Of ClientInfoForm)())
+        Assert.Empty(Application.OpenForms.OfType(Of OptionsForm)())
     End Sub
 
 End Class

@@ -107,20 +107,31 @@ Public Class MigrationTests
     End Sub
 
     <Fact>
-    Public Sub OptionsScreenSavesTheDebugLogFile()
-        Dim Before As String = MySettings.DebugFilename
+    Public Sub OptionsScreenSavesTheDebugLogFileAndADocumentFolderThatExists()
+        Dim Settings As valmemex.My.MySettings = valmemex.My.MySettings.Default
+        Dim Before As String() = {MySettings.DebugFilename, Settings.Doc_Path, Settings.Doc_SubDir}
         Dim Wanted As String = Path.Combine(Path.GetTempPath(), "options-" & Guid.NewGuid.ToString("N") & ".log")
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "options-" & Guid.NewGuid.ToString("N"))
         Try
             Using Screen As New OptionsForm
                 Screen.Show()
                 Screen.txtDebugFilename.Text = Wanted
+                Screen.txtDocPath.Text = Path.Combine(Folder, "Plans3")
+                Screen.btnSave.PerformClick()
+                Assert.True(Directory.Exists(Path.Combine(Folder, "Plans3")))
+                ' An empty box is no folder: the setting goes back to "(default)".
+                Screen.txtDocPath.Text = ""
                 Screen.btnSave.PerformClick()
             End Using
             ' Read back from the saved file.
-            valmemex.My.MySettings.Default.Reload()
+            Settings.Reload()
             Assert.Equal(Wanted, MySettings.DebugFilename)
+            Assert.Equal("(default)", Settings.Doc_Path)
         Finally
-            MySettings.DebugFilename = Before
+            Settings.Doc_Path = Before(1)
+            Settings.Doc_SubDir = Before(2)
+            MySettings.DebugFilename = Before(0)
+            If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
         End Try
     End Sub
 

@@ -52,12 +52,23 @@ namespace Infragistics.Documents.Reports.Report
             if (s.Orientation == PageOrientation.Landscape) { w = s.PageSize.Height; h = s.PageSize.Width; }
             var m = s.PageMargins;
             double contentW = w - m.Left - m.Right;
-            double bodyBottom = h - m.Bottom - (s.Footer?.Height ?? 0);
-            Func<int, double> bodyTop = p => m.Top + (s.Header != null && (p == 0 || s.Header.Repeat) ? s.Header.Height : 0);
+            var measure = XGraphics.CreateMeasureContext(new XSize(w, h), XGraphicsUnit.Point, XPageDirection.Downwards);
+            // The page number keeps a line of its own: above the header and body, or below the footer.
+            var n = s.PageNumbering;
+            var numFont = XFontOf(n.Style.Font);
+            double numTop = Place(n.Alignment.Vertical, m.Top, h - m.Bottom, numFont.GetHeight()) + n.OffsetY;
+            bool numBelow = n.Alignment.Vertical == Alignment.Bottom;
+            double pageTop = numBelow ? m.Top : Math.Max(m.Top, numTop + numFont.GetHeight());
+            double pageBottom = numBelow ? Math.Min(h - m.Bottom, numTop) : h - m.Bottom;
+            double headerH = 0, footerH = 0;
+            var header = s.Header == null ? null : LayoutBand(measure, s.Header, contentW, out headerH);
+            var footer = s.Footer == null ? null : LayoutBand(measure, s.Footer, contentW, out footerH);
+            double bodyBottom = pageBottom - footerH;
+            Func<int, bool> hasHeader = p => header != null && (p == 0 || s.Header.Repeat);
+            Func<int, double> bodyTop = p => pageTop + (hasHeader(p) ? headerH : 0);
 
             // Lay the tables out first, so the page count is known for the page numbers.
             var pages = new List<List<Action<XGraphics>>> { new List<Action<XGraphics>>() };
-            var measure = XGraphics.CreateMeasureContext(new XSize(w, h), XGraphicsUnit.Point, XPageDirection.Downwards);
             double y = bodyTop(0);
             foreach (var t in s.Tables)
             {
@@ -86,7 +97,6 @@ namespace Infragistics.Documents.Reports.Report
                 }
             }
 
-            var n = s.PageNumbering;
             for (int p = 0; p < pages.Count; p++)
             {
                 var page = doc.AddPage();
@@ -94,19 +104,16 @@ namespace Infragistics.Documents.Reports.Report
                 page.Height = XUnit.FromPoint(h);
                 using (var g = XGraphics.FromPdfPage(page))
                 {
-                    if (s.Header != null && (p == 0 || s.Header.Repeat))
-                        DrawBand(g, s.Header, m.Left, m.Top, contentW);
+                    if (hasHeader(p))
+                        foreach (var draw in header) draw(g, m.Left, pageTop);
                     foreach (var draw in pages[p]) draw(g);
-                    if (s.Footer != null)
-                        DrawBand(g, s.Footer, m.Left, h - m.Bottom - s.Footer.Height, contentW);
+                    if (footer != null)
+                        foreach (var draw in footer) draw(g, m.Left, bodyBottom);
                     if (p > 0 || !n.SkipFirst)
                     {
                         string text = n.Template.Replace("[Page #]", (p + 1).ToString()).Replace("[TotalPages]", pages.Count.ToString());
-                        var font = XFontOf(n.Style.Font);
-                        var size = g.MeasureString(text, font);
-                        double x = Place(n.Alignment.Horizontal, m.Left, w - m.Right, size.Width) + n.OffsetX;
-                        double ty = Place(n.Alignment.Vertical, m.Top, h - m.Bottom, size.Height) + n.OffsetY;
-                        g.DrawString(text, font, XBrushOf(n.Style.Brush), x, ty, XStringFormats.TopLeft);
+                        double x = Place(n.Alignment.Horizontal, m.Left, w - m.Right, g.MeasureString(text, numFont).Width) + n.OffsetX;
+                        g.DrawString(text, numFont, XBrushOf(n.Style.Brush), x, numTop, XStringFormats.TopLeft);
                     }
                 }
             }
@@ -172,20 +179,46 @@ namespace Infragistics.Documents.Reports.Report
             }
         }
 
-        private static void DrawBand(XGraphics g, Band band, double x, double y, double width)
+        // Lays a band out from its top: each text or canvas starts at its own offset, or lower where the one
+        // above it runs further down, so none prints over another; the band grows to hold them all.
+        private static List<Action<XGraphics, double, double>> LayoutBand(XGraphics measure, Band band, double width, out double height)
         {
-            foreach (var t in band.Texts)
+            var draws = new List<Action<XGraphics, double, double>>();
+            double bottom = 0;
+            foreach (var item in band.Texts.Cast<object>().Concat(band.Canvases).OrderBy(i => (i as Text.TextImpl)?.Y ?? ((Canvas)i).Y))
             {
-                var lines = Wrap(g, t.Runs.Select(r => r.Value == null ? Run(r.Key, XFontOf(new Graphics.Font("Arial", 10)), XBrushes.Black)
-                                                                       : Run(r.Key, XFontOf(r.Value.Font), XBrushOf(r.Value.Brush))), width - t.X);
-                double textH = lines.Sum(l => l.Height);
-                double top = Place(t.Alignment.Vertical, y + t.Y, y + band.Height, textH);
-                if (t.Background != null && t.Background.Color.Value.A > 0)
-                    g.DrawRectangle(new XSolidBrush(XColorOf(t.Background.Color.Value)), x + t.X, top, width - t.X, textH);
-                DrawLines(g, lines, x + t.X, top, width - t.X, t.Alignment.Horizontal);
+                if (item is Canvas c)
+                {
+                    double top = Math.Max(c.Y, bottom);
+                    draws.Add((g, x, y) => { foreach (var op in c.Ops) op(g, x + c.X, y + top); });
+                    bottom = top + c.Bottom;
+                    continue;
+                }
+                var t = (Text.TextImpl)item;
+                var lines = Wrap(measure, Runs(t), width - t.X);
+                double textH = lines.Sum(l => l.Height), from = Math.Max(t.Y, bottom);
+                double textTop = Place(t.Alignment.Vertical, from, Math.Max(band.Height, from + textH), textH);
+                draws.Add((g, x, y) =>
+                {
+                    if (t.Background != null && t.Background.Color.Value.A > 0)
+                        g.DrawRectangle(new XSolidBrush(XColorOf(t.Background.Color.Value)), x + t.X, y + textTop, width - t.X, textH);
+                    DrawLines(g, lines, x + t.X, y + textTop, width - t.X, t.Alignment.Horizontal);
+                });
+                bottom = textTop + textH;
             }
-            foreach (var c in band.Canvases)
-                foreach (var op in c.Ops) op(g, x + c.X, y + c.Y);
+            height = Math.Max(band.Height, bottom);
+            return draws;
+        }
+
+        // A text's runs; a line break is as high as the text before it.
+        private static IEnumerable<Piece> Runs(Text.TextImpl t)
+        {
+            var font = new Graphics.Font("Arial", 10);
+            foreach (var r in t.Runs)
+            {
+                if (r.Value != null) font = r.Value.Font;
+                yield return Run(r.Key, XFontOf(font), r.Value == null ? XBrushes.Black : XBrushOf(r.Value.Brush));
+            }
         }
     }
 }

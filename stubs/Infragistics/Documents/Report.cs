@@ -73,6 +73,7 @@ namespace Infragistics.Documents.Reports.Report
     internal class Canvas : ICanvas
     {
         internal readonly float X, Y;
+        internal double Bottom;   // the lowest point drawn, below the canvas's own top
         internal readonly List<System.Action<PdfSharp.Drawing.XGraphics, double, double>> Ops = new List<System.Action<PdfSharp.Drawing.XGraphics, double, double>>();
         internal Canvas(float x, float y) { X = x; Y = y; }
 
@@ -84,12 +85,14 @@ namespace Infragistics.Documents.Reports.Report
         {
             var font = PdfRenderer.XFontOf(Font);
             var brush = PdfRenderer.XBrushOf(Brush);
+            Bottom = System.Math.Max(Bottom, y + font.GetHeight());
             Ops.Add((g, ox, oy) => g.DrawString(text, font, brush, ox + x, oy + y, PdfSharp.Drawing.XStringFormats.TopLeft));
         }
 
         public void DrawLine(float x1, float y1, float x2, float y2)
         {
             var pen = new PdfSharp.Drawing.XPen(PdfRenderer.XColorOf(Pen.Color.Value), Pen.Width);
+            Bottom = System.Math.Max(Bottom, System.Math.Max(y1, y2) + Pen.Width / 2);
             Ops.Add((g, ox, oy) => g.DrawLine(pen, ox + x1, oy + y1, ox + x2, oy + y2));
         }
     }

@@ -55,7 +55,7 @@ namespace Infragistics.Win.UltraWinGrid
         readonly HashSet<UltraGridRow> _selRows = new HashSet<UltraGridRow>();
         object _dataSource;
         internal int Quiet;
-        bool _colMovePending, _stylesDirty = true;
+        bool _colMovePending, _stylesDirty = true, _formEdit;
         Point _lastMouse;
         UltraGridColumn _dragCol;
 
@@ -102,6 +102,8 @@ namespace Infragistics.Win.UltraWinGrid
                 cell.Store(View[e.ColumnIndex, e.RowIndex].Value);
                 AfterCellUpdate?.Invoke(this, new CellEventArgs(cell));
             };
+            // Without AllowUpdate the user edits no cell by typing or clicking; only PerformAction opens an editor.
+            View.CellBeginEdit += (s, e) => e.Cancel = !_formEdit && DisplayLayout.Override.AllowUpdate == DefaultableBoolean.False;
             View.CellEnter += (s, e) =>
             {
                 if (Quiet > 0 || e.RowIndex < 0 || e.RowIndex >= _rows.Count) return;
@@ -157,9 +159,15 @@ namespace Infragistics.Win.UltraWinGrid
         public bool PerformAction(UltraGridAction action)
         {
             if (action != UltraGridAction.EnterEditMode || View.CurrentCell == null) return false;
-            if (IsHandleCreated) BeginInvoke((Action)(() => View.BeginEdit(true)));
-            else View.BeginEdit(true);
+            if (IsHandleCreated) BeginInvoke((Action)EditCurrentCell);
+            else EditCurrentCell();
             return true;
+        }
+
+        void EditCurrentCell()
+        {
+            _formEdit = true;
+            try { View.BeginEdit(true); } finally { _formEdit = false; }
         }
 
         public void BeginInit() { }

@@ -210,15 +210,15 @@ Public Class AccountCalc
     Private Function ClientAgeAt(ByVal IncomeSourceAccount As IncomeSourceAccount, ByVal TheYear As Integer) As Integer
         Dim temp As Integer
         ' Age is taken at today's month and day in TheYear, so the result shifts with the date the
-        ' report is run.
-        Dim deathDate As DateTime = New DateTime(TheYear, Now.Month, Now.Day)
+        ' report is run. AddYears turns 29 February into the 28th in a year that has none.
+        Dim deathDate As DateTime = Now.Date.AddYears(TheYear - Now.Year)
         temp = GUIUtil.CalcAgeAt(deathDate, _document.Client.ClientInfo.DOB)
         Return temp
     End Function
 
     Private Function SpouseAgeAt(ByVal IncomeSourceAccount As IncomeSourceAccount, ByVal TheYear As Integer) As Integer
         Dim temp As Integer
-        Dim deathDate As DateTime = New DateTime(TheYear, Now.Month, Now.Day)
+        Dim deathDate As DateTime = Now.Date.AddYears(TheYear - Now.Year)
         temp = GUIUtil.CalcAgeAt(deathDate, _document.Client.SpouseInfo.DOB)
         Return temp
     End Function

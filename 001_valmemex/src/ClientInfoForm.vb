@@ -267,7 +267,7 @@ Public Class ClientInfoForm
             Me.cbRetirementAge.Text = Client.ClientInfo.RetirementAge
             GUIUtil.ClearError(Me.cbRetirementAge, Me.ErrorProvider1)
         Else
-            Me.dtpRetirementDate.Value = New DateTime(Now.Year + 10, Now.Month, Now.Day)
+            Me.dtpRetirementDate.Value = Now.Date.AddYears(10)
             Me.cbRetirementAge.Text = "65"
             GUIUtil.ClearError(Me.cbRetirementAge, Me.ErrorProvider1)
         End If
@@ -288,7 +288,7 @@ Public Class ClientInfoForm
             Me.cbSRetirementAge.Text = Client.SpouseInfo.RetirementAge.ToString
             GUIUtil.ClearError(Me.cbSRetirementAge, Me.ErrorProvider1)
         Else
-            Me.dtpSRetirementDate.Value = New DateTime(Now.Year + 10, Now.Month, Now.Day)
+            Me.dtpSRetirementDate.Value = Now.Date.AddYears(10)
             ' An empty spouse age is saved as 0. That is the same value the RetirementAge > 0 test
             ' treats as "none" on the next load.
             Me.cbSRetirementAge.Text = ""
@@ -389,7 +389,7 @@ Public Class ClientInfoForm
             If Not isDOBValid Then
                 If DateTime.Parse(Me.txtDob.Text) >= DateTime.Today Then
                     GUIUtil.SetError(sender, Me.ErrorProvider1, "Future dates are not supported.")
-                ElseIf DateTime.Parse(Me.txtDob.Text).Year + 21 > Now.Year Then
+                ElseIf GUIUtil.CalcAge(DateTime.Parse(Me.txtDob.Text)) < 18 Then
                     GUIUtil.SetError(sender, Me.ErrorProvider1, "Clients must be 18 or older to be eligable for an Income Plan")
                 Else
                     ' The picker handler is detached while the date is set from the age. Otherwise

@@ -15,7 +15,8 @@ Public Class FontDialog
 
         _applyToGrid = applyToGrid
         ' The dialog reads its starting values from this snapshot. ApplyCellStyle compares against
-        ' it to decide which properties to overwrite.
+        ' it to decide which properties to overwrite; each Apply to cells makes what it applied the
+        ' new snapshot.
         _originalStyleInfo = style.DeepCopy
         ' StyleInfo is a reference type, so this keeps the caller's own object. UpdateStyleInfo
         ' writes the chosen values into it, and the caller sees them.
@@ -151,12 +152,14 @@ Public Class FontDialog
             For Each cell In cells
                 ApplyCellStyle(cell, style)
             Next
+            ' A later Apply writes back a value changed here, and Cancel restores it.
+            _originalStyleInfo = style.DeepCopy
         End If
     End Sub
 
     Private Sub ApplyCellStyle(ByRef cell As UltraGridCell, ByRef style As StyleInfo)
-        ' Only properties the user changed from the starting style are written. The others keep
-        ' each cell's own value, so mixed selections keep their differences.
+        ' Only properties the user changed from the last applied (at first the starting) style are
+        ' written. The others keep each cell's own value, so mixed selections keep their differences.
         If Not _originalStyleInfo.Color = style.Color Then
             cell.Appearance.ForeColor = System.Drawing.ColorTranslator.FromHtml(style.Color)
         End If
@@ -266,7 +269,10 @@ Public Class FontDialog
 
         ' Height is measured with Verdana at the chosen size whatever font was picked, plus 8
         ' pixels of padding. For example, if "A" measures 18 pixels tall, the editor becomes 26.
-        Dim sz As Size = TextRenderer.MeasureText("A", New Font("Verdana", style.Size))
+        Dim sz As Size
+        Using measureFont As New Font("Verdana", style.Size)
+            sz = TextRenderer.MeasureText("A", measureFont)
+        End Using
         _reportHeaderEditor.Height = sz.Height + 8
 
         ' Header heights may have changed, so the owner lays the headers out again.

@@ -56,9 +56,9 @@ Public Class FormManager
             ' If you get here, you failed to validate, so force the user back to the _VerifyingLicenceForm
             SetScreenLocAndSize(_VerifyingLicenceForm)
             ' The next form is shown before the current one is hidden, so a window stays on screen
-            ' during the switch.
+            ' during the switch. When the licence form is already current, it is not hidden.
             _VerifyingLicenceForm.Show()
-            _currentForm.Hide()
+            If Not _currentForm.Equals(_VerifyingLicenceForm) Then _currentForm.Hide()
             _currentForm = _VerifyingLicenceForm
         Else
             ' If you get here, then continue as originally requested to NextForm

@@ -381,10 +381,11 @@ Public Class GUIUtil
 
         ' Double.TryParse uses the current culture's decimal separator.
         If Double.TryParse(PctStr, PctVal) Then
-            'it's not pretty, but we handle a value like "30" as 30%, and a value like ".30" or ".30%" as 30%
-            If PctVal >= 1 Then
-                ' Values of 1 or more are percent points and smaller ones are fractions. "30" and
-                ' ".30" both become 0.30, "1" becomes 0.01, and "0.5" stays 0.5, which is 50%.
+            'it's not pretty, but we handle a value like "30" or "30%" as 30%, and a value like ".30" as 30%
+            If PctVal >= 1 OrElse TheComboBox.Text.Contains("%") Then
+                ' Values of 1 or more, and any value with a % sign, are percent points; smaller ones
+                ' are fractions. "30" and ".30" both become 0.30, "1" becomes 0.01, "0.50%" becomes
+                ' 0.005, and "0.5" stays 0.5, which is 50%.
                 PctVal = PctVal / 100
             End If
             ' Both bounds are inclusive.

@@ -117,7 +117,7 @@ Public Class IncomeForLifeReportPreviewUC
             If icount < NumberOfCellsToFix Then
                 xScratch.InnerText = "0.4in"
             Else
-                xScratch.InnerText = individualCellWidth & "in"
+                xScratch.InnerText = individualCellWidth.ToString(Globalization.CultureInfo.InvariantCulture) & "in"
             End If
 
         Next

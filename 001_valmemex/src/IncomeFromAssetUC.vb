@@ -469,7 +469,7 @@ Public Class IncomeFromAssetUC
                         ' The list is told only after every field has been copied.
                         NotifyObservers(GuiEventEnum.BtnSaveClicked)
                     Catch ex As Exception
-                        SetState(_state, MyEvent)       'keep state the same but..
+                        SetState(MyStateEnum.EditingForm, MyEvent)       'keep state the same but..
                         ShowError("IFAUC: ERROR: Unable to save changes", Nothing)
                     End Try
                 Case GuiEventEnum.FormDirtyEvent

@@ -470,7 +470,7 @@ Public Class IncomeSourcesForm
     ''' only move down and the last can only move up.
     ''' </summary>
     Private Sub EnableDisableMoveUpDown()
-        If _choice.Accounts.Count = 0 OrElse _choice.Accounts.Count = 1 OrElse _state = MyStateEnum.EditingAccount Then
+        If _choice.Accounts Is Nothing OrElse _choice.Accounts.Count = 0 OrElse _choice.Accounts.Count = 1 OrElse _state = MyStateEnum.EditingAccount Then
             btnMoveUp.Enabled = False
             btnMoveDown.Enabled = False
 

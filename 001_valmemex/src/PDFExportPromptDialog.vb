@@ -83,9 +83,10 @@ Public Class PDFExportPromptDialog
         For i = 0 To fileArray.Length - 1
             fileName = fileArray(i).Substring(fileArray(i).LastIndexOf("\") + 1, fileArray(i).Length - (fileArray(i).LastIndexOf("\") + 1))
             ' Dropping a lowercase ".pdf" lets both "plan.pdf" and "Plan" match an existing
-            ' Plan.pdf, compared without case.
+            ' Plan.pdf, compared without case. Only the extension goes, so a separator is still
+            ' refused below.
             If text.EndsWith(".pdf") Then
-                text = Path.GetFileNameWithoutExtension(text)
+                text = text.Substring(0, text.Length - 4)
             End If
             If Path.GetFileNameWithoutExtension(fileArray(i)).ToLower = text.ToLower Then
                 Return "A file with the specified name already exists."

@@ -109,6 +109,9 @@ Public Class SerializableDictionary(Of TKey, TValue)
             'read </item> Or pass through To next loop
             Reader.MoveToContent()
         End While
+
+        ' Step past the wrapper's end tag too, so the caller's next member is read from there.
+        If reader.NodeType = XmlNodeType.EndElement Then reader.ReadEndElement()
     End Sub
 
 End Class

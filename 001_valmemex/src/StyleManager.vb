@@ -99,10 +99,9 @@ Public Class StyleManager
         Dim styles As New Dictionary(Of String, Object)
         Dim aArray = s.Split(New Char() {";"c})
 
-        ' The loop stops one short of the last segment, so any text after the final ';' is
-        ' ignored. For example, "color:red;font-size:12pt" yields only color, so each declaration
-        ' must end with ';'.
-        For i = 0 To aArray.Length - 2
+        ' The last segment counts too, so "color:red;font-size:12pt" yields both; after a final
+        ' ';' it is empty and skipped.
+        For i = 0 To aArray.Length - 1
             ' Empty segments, such as those between ";;", are skipped.
             If aArray(i).Length > 0 Then
                 Dim tmp = aArray(i).Split(New Char() {":"c})
@@ -180,7 +179,7 @@ Public Class StyleManager
     Public Shared Function GetAllHeadersFromGrid(ByVal ultraGrid As UltraGrid) As ColumnHeader()
         Dim collLength = ultraGrid.DisplayLayout.Bands(0).Columns.Count
 
-        Dim colls(collLength) As ColumnHeader
+        Dim colls(collLength - 1) As ColumnHeader
         For i As Integer = 0 To collLength - 1
             colls(i) = ultraGrid.DisplayLayout.Bands(0).Columns(i).Header
         Next

@@ -23,8 +23,9 @@ namespace valmemex.cslib
                 String newDir;
                 String newFile;
 
-                // All folders are created first, so every file copy below has its target folder in
-                // place.
+                // All folders are created first, the target itself included, so every file copy
+                // below has its target folder in place.
+                Directory.CreateDirectory(toDir);
                 foreach (string dirPath in Directory.GetDirectories(fullPath, "*", SearchOption.AllDirectories))
                 {
                     // The relative path is the text after the source's full path. For example,

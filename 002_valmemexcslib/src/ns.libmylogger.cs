@@ -18,10 +18,12 @@ namespace valmemex.cslib {
 
         private static bool bLoggingEnabled = false;
 
+        private static MemoryAppender memory = null;
+
         public static void UseLogfile( string logFile) {
-            // Only the first file named is used; a call with a different file afterwards is
-            // ignored.
-            if( usingLogFile == null || usingLogFile.Equals(logFile) == true) {
+            // Only the first file named is used; a later call, with the same file or another, is
+            // ignored, so no appender is added twice.
+            if( usingLogFile == null) {
 
                 usingLogFile = logFile;
 
@@ -43,8 +45,8 @@ namespace valmemex.cslib {
                 roller1.ActivateOptions();
                 h.Root.AddAppender(roller1);
 
-                // The in-memory appender also keeps every event, alongside the file.
-                MemoryAppender memory = new MemoryAppender();
+                // The in-memory appender also keeps the recent events, alongside the file.
+                memory = new MemoryAppender();
                 memory.ActivateOptions();
                 h.Root.AddAppender(memory);
 
@@ -68,6 +70,8 @@ namespace valmemex.cslib {
                     MyLogger.UseLogfile(@"C:\temp\RetireNow.log");
                 }
                 log.Info(msg);
+                // Emptied at 1000 events, so a long run does not grow it without bound.
+                if (memory.GetEvents().Length >= 1000) memory.Clear();
             }
         }
     }

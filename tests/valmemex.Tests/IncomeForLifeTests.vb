@@ -252,8 +252,10 @@ Public Class IncomeForLifeTests
     End Sub
 
     <Fact>
-    Public Sub TabMenuRenamesTheClickedScenario()
-        WithReport(DocWithPlan(), True,
+    Public Sub TabMenuRenamesTheOpenScenarioAndItsOptionsStillWork()
+        Dim doc As DocWithChoices = DocWithPlan()
+        doc.ActiveChoiceName = "Plan B"
+        WithReport(doc, True,
             Sub(f)
                 TabMenu(f, "Plan B", f.rename)
                 Assert.True(f.txtTabRename.Visible)
@@ -262,6 +264,8 @@ Public Class IncomeForLifeTests
                 Assert.Equal({"(Current)", "Bob at 70"}, TabKeys(f))
                 Assert.Equal({"(Current)", "Bob at 70"}, Globals.ActiveDocument.Choices.Select(Function(c) c.ChoiceName).ToArray())
                 Assert.Equal(ReportKindEnum.Rpt_SpouseDies, Globals.ActiveDocument.FindChoice("Bob at 70").ReportOptions.ReportKind)
+                f.cbClientDiesAtAge.selectAge(70)
+                Assert.Equal("Report scenario is Ann Lee dies at age 70", Find(Of Control)(f, "headerEditor2").Text)
             End Sub)
     End Sub
 

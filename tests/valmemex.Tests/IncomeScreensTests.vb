@@ -170,8 +170,11 @@ Public Class IncomeScreensTests
             Assert.False(details.btnSave.Enabled)
             box.Text = "2.5%"
         Next
+        ' A percentage below one keeps its % sign's meaning.
+        details.cbCOLAPct.Text = "0.5%"
+        Raise(details.cbCOLAPct, "OnValidating", New ComponentModel.CancelEventArgs())
         details.btnSave.PerformClick()
-        Assert.Equal({0.025, 0.025, 0.025, 0.025}, Saved().IFAAccounts.Select(Function(a) {a.BonusPct, a.RollUpPct, a.PayoutPct, a.COLAPct}).Single())
+        Assert.Equal({0.025, 0.025, 0.025, 0.005}, Saved().IFAAccounts.Select(Function(a) {a.BonusPct, a.RollUpPct, a.PayoutPct, a.COLAPct}).Single())
     End Sub
 
     <Fact>

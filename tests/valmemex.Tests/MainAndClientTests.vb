@@ -130,6 +130,8 @@ Public Class MainAndClientTests
         screen.txtDob.Text = Now.AddYears(-10).ToString("MM/dd/yyyy")
         Assert.StartsWith("Clients must be 18 or older", errorOf(screen.txtDob))
         Assert.False(screen.btnSave.Enabled)
+        screen.txtDob.Text = Now.AddYears(-19).ToString("MM/dd/yyyy")
+        Assert.Equal("", errorOf(screen.txtDob))
 
         screen.txtDob.Text = "01/15/1960"
         Assert.Equal("", errorOf(screen.txtDob))

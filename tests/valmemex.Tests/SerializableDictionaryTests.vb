@@ -1,5 +1,11 @@
 Imports System.IO
 Imports System.Xml
+Imports System.Xml.Serialization
+
+Public Class TemplateHolder
+    Public Property Styles As valmemex.SerializableDictionary(Of String, String)
+    Public Property Name As String
+End Class
 
 Public Class SerializableDictionaryTests
 
@@ -23,6 +29,14 @@ Public Class SerializableDictionaryTests
         Assert.Equal(2, back.Count)
         Assert.Equal("Verdana", back("year"))
         Assert.Equal("Arial", back("total"))
+
+        ' As a member, followed by another one.
+        Dim serializer As New XmlSerializer(GetType(TemplateHolder))
+        Dim xml As New StringWriter
+        serializer.Serialize(xml, New TemplateHolder With {.Styles = dict, .Name = "mine"})
+        Dim holder As TemplateHolder = CType(serializer.Deserialize(New StringReader(xml.ToString())), TemplateHolder)
+        Assert.Equal("Arial", holder.Styles("total"))
+        Assert.Equal("mine", holder.Name)
     End Sub
 
 End Class

@@ -89,6 +89,10 @@ Public Class StartTests
         Assert.Contains("Licence Validation Failed", messages.Single())
         Assert.False(Globals.FormManager.IsOnMainForm())
         Assert.True(ShownForm(Of VerifyingLicenceForm)().ValidationFailed)
+        ' Another screen asked for brings the user back to the verification screen, still shown.
+        Globals.FormManager.SwitchToMainForm()
+        Assert.False(Globals.FormManager.IsOnMainForm())
+        Assert.NotNull(ShownForm(Of VerifyingLicenceForm)())
     End Sub
 
     <Fact>

@@ -23,6 +23,14 @@ namespace valmemex.cslib.Tests
             Assert.Equal(1, ok);
             Assert.Equal(1, failed);
             Assert.Equal("b", File.ReadAllText(Path.Combine(to, "sub", "b.txt")));
+
+            // Only top-level files, into a target that does not exist yet.
+            string flat = Path.Combine(root, "flat"), newTo = Path.Combine(root, "new");
+            Directory.CreateDirectory(flat);
+            File.WriteAllText(Path.Combine(flat, "c.txt"), "c");
+            Assert.True(FileUtil.MoveDirectory(flat, newTo, ref ok, ref failed));
+            Assert.Equal(1, ok);
+            Assert.Equal("c", File.ReadAllText(Path.Combine(newTo, "c.txt")));
             Directory.Delete(root, true);
         }
     }

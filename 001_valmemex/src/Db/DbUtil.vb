@@ -81,6 +81,8 @@ Public Class DbUtil
     ' Purpose: Open a Document
     '------------------------------------------------------
     Public Shared Sub OpenDb(ByVal sqliteDbPath As String)
+        ' A factory and session still open are closed first, so no stale session is handed out.
+        CloseDb()
         ' Asks for DoNothing, but CreateSessionFactory switches to CreateDatabase if this path
         ' does not exist yet.
         _sqliteFilename = sqliteDbPath
@@ -95,8 +97,8 @@ Public Class DbUtil
         ' Close the current Document in progress
         If Not (_sessionFactory Is Nothing) Then
             ' The rebuild that follows drops and recreates every mapped table, so all stored
-            ' documents are lost.
-            _sessionFactory.Close()
+            ' documents are lost. The cached session goes with the factory.
+            CloseDb()
         End If
         ' Create our session factory
         _sessionFactory = CreateSessionFactory(DbAction.CreateDatabase)
@@ -107,9 +109,9 @@ Public Class DbUtil
     '          and the database.  If so, then update the database
     '------------------------------------------------------
     Public Shared Sub UpdateDb()
-        ' Close the current Document in progress
+        ' Close the current Document in progress, and its cached session
         If Not (_sessionFactory Is Nothing) Then
-            _sessionFactory.Close()
+            CloseDb()
         End If
         ' Create our session factory
         _sessionFactory = CreateSessionFactory(DbAction.UpdateDatabase)
@@ -136,11 +138,10 @@ Public Class DbUtil
         config.Database(SQLiteConfiguration.Standard.UsingFile(sqlLiteFilename).ShowSql())
 
         ' Defines where to find mapping entities/classes
-        config.Mappings(Sub(x) x.FluentMappings.AddFromAssemblyOf(Of Person)())
+        config.Mappings(Sub(x) x.FluentMappings.AddFromAssemblyOf(Of Person)().Conventions.Add(DefaultLazy.Never()))
 
         ' Build Schema
         config.ExposeConfiguration(AddressOf BuildSchema)
-        DefaultLazy.Never()
 
         ' Turn it into a session factory.
         Return config.BuildSessionFactory()

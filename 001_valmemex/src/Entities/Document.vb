@@ -79,7 +79,7 @@ Public Class Document
 
             ' If the file doesn't exist, then save it
             If Me.FilePath Is Nothing Then
-                ioWriter = New StreamWriter(FilePathAndName, append:=True)
+                ioWriter = New StreamWriter(FilePathAndName, append:=False)
                 ' Opening reads only the first two lines, ID then path, so this order must stay.
                 ioWriter.WriteLine(Document_ID)
                 ioWriter.WriteLine(FilePathAndName)
@@ -116,13 +116,13 @@ Public Class Document
             ' Get the ID and Filename from the storage file
             Dim ioReader As New StreamReader(TheFilename)
             Dim IdStr As String = ioReader.ReadLine()
-            ' Long.Parse throws on an empty or non-numeric first line; the Catch below shows the
-            ' general open error.
-            Dim Document_ID As Long = Long.Parse(IdStr)
             ' This line must equal the path being opened, compared case-insensitively. A pointer
             ' file that was moved or copied is refused.
             Dim StoredFilename As String = ioReader.ReadLine()
             ioReader.Close()
+            ' Long.Parse throws on an empty or non-numeric first line, after the file is closed;
+            ' the Catch below shows the general open error.
+            Dim Document_ID As Long = Long.Parse(IdStr)
 
             ' Don't let them open up if file is inconsistent
             If StoredFilename.ToLower.Equals(TheFilename.ToLower) Then

@@ -394,10 +394,10 @@ Public Class MySettings
             ' is a parent of the build folder rather than the exe's own folder.
             If myInstallDir.Contains("GUI\bin\Debug") Then
                 retInstallDir = Path.GetDirectoryName(myInstallDir)
-                retInstallDir = Path.GetFullPath(retInstallDir + "..\..\..")
+                retInstallDir = Path.GetFullPath(retInstallDir + "\..\..\..")
             ElseIf Globals.IsRunningInVisualStudio Then
                 retInstallDir = Path.GetDirectoryName(myInstallDir)
-                retInstallDir = Path.GetFullPath(retInstallDir + "..\..\..")
+                retInstallDir = Path.GetFullPath(retInstallDir + "\..\..\..")
             Else
                 retInstallDir = myInstallDir
             End If

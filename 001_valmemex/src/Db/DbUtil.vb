@@ -94,12 +94,9 @@ Public Class DbUtil
     ' Purpose: Recreate the sqlite database file
     '------------------------------------------------------
     Public Shared Sub ReCreateDb()
-        ' Close the current Document in progress
-        If Not (_sessionFactory Is Nothing) Then
-            ' The rebuild that follows drops and recreates every mapped table, so all stored
-            ' documents are lost. The cached session goes with the factory.
-            CloseDb()
-        End If
+        ' Close the current Document in progress, and its cached session. The rebuild that follows
+        ' drops and recreates every mapped table, so all stored documents are lost.
+        CloseDb()
         ' Create our session factory
         _sessionFactory = CreateSessionFactory(DbAction.CreateDatabase)
     End Sub
@@ -110,9 +107,7 @@ Public Class DbUtil
     '------------------------------------------------------
     Public Shared Sub UpdateDb()
         ' Close the current Document in progress, and its cached session
-        If Not (_sessionFactory Is Nothing) Then
-            CloseDb()
-        End If
+        CloseDb()
         ' Create our session factory
         _sessionFactory = CreateSessionFactory(DbAction.UpdateDatabase)
     End Sub

@@ -6,7 +6,7 @@ namespace valmemex.cslib.Tests
     public class FileUtilTests
     {
         [Fact]
-        public void MoveDirectory_CopiesTreeAndReportsCounts()
+        public void CopyDirectory_CopiesTreeAndReportsCounts()
         {
             string root = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
             string from = Path.Combine(root, "from"), to = Path.Combine(root, "to");
@@ -17,7 +17,7 @@ namespace valmemex.cslib.Tests
             File.WriteAllText(Path.Combine(to, "a.txt"), "already there");
             int ok = -1, failed = -1;
 
-            bool allCopied = FileUtil.MoveDirectory(from, to, ref ok, ref failed);
+            bool allCopied = FileUtil.CopyDirectory(from, to, ref ok, ref failed);
 
             Assert.False(allCopied);
             Assert.Equal(1, ok);
@@ -28,7 +28,7 @@ namespace valmemex.cslib.Tests
             string flat = Path.Combine(root, "flat"), newTo = Path.Combine(root, "new");
             Directory.CreateDirectory(flat);
             File.WriteAllText(Path.Combine(flat, "c.txt"), "c");
-            Assert.True(FileUtil.MoveDirectory(flat, newTo, ref ok, ref failed));
+            Assert.True(FileUtil.CopyDirectory(flat, newTo, ref ok, ref failed));
             Assert.Equal(1, ok);
             Assert.Equal("c", File.ReadAllText(Path.Combine(newTo, "c.txt")));
             Directory.Delete(root, true);

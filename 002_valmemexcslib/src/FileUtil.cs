@@ -8,7 +8,7 @@ namespace valmemex.cslib
     {
         //---------------------------------
         // This function copies the contents of fromDir into toDir
-        public static bool MoveDirectory(string fromDir, string toDir,
+        public static bool CopyDirectory(string fromDir, string toDir,
                                         ref int nSuccess, ref int nFailed)
         {
             nSuccess = 0;

@@ -28,22 +28,22 @@ namespace valmemex.cslib {
                 usingLogFile = logFile;
 
                 Hierarchy h = (Hierarchy)log4net.LogManager.GetRepository();
-                RollingFileAppender roller1 = new RollingFileAppender();
-                roller1.AppendToFile = false;
-                roller1.File = logFile;
+                RollingFileAppender roller = new RollingFileAppender();
+                roller.AppendToFile = false;
+                roller.File = logFile;
 
                 PatternLayout p = new PatternLayout();
                 p.ConversionPattern = "%date [%thread] %message%newline";
                 p.ActivateOptions();
-                roller1.Layout = p;
+                roller.Layout = p;
                 // Size-based rolling keeps the current file plus 5 backups of up to 200MB each, so
                 // at most 6 files.
-                roller1.MaxSizeRollBackups = 5;
-                roller1.MaximumFileSize = "200MB";
-                roller1.RollingStyle = RollingFileAppender.RollingMode.Size;
-                roller1.StaticLogFileName = true;
-                roller1.ActivateOptions();
-                h.Root.AddAppender(roller1);
+                roller.MaxSizeRollBackups = 5;
+                roller.MaximumFileSize = "200MB";
+                roller.RollingStyle = RollingFileAppender.RollingMode.Size;
+                roller.StaticLogFileName = true;
+                roller.ActivateOptions();
+                h.Root.AddAppender(roller);
 
                 // The in-memory appender also keeps the recent events, alongside the file.
                 memory = new MemoryAppender();

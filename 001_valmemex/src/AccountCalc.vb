@@ -191,36 +191,24 @@ Public Class AccountCalc
     ''' counts as not owned.
     ''' </summary>
     Private Function IsAccountClientAccount(ByVal IncomeSourceAccount As IncomeSourceAccount) As Boolean
-        Dim temp As Boolean = False
-        If IncomeSourceAccount.Owner = Globals.ActiveDocument.Client.ClientInfo.FullName Then
-            temp = True
-        End If
-        Return temp
+        Return IncomeSourceAccount.Owner = Globals.ActiveDocument.Client.ClientInfo.FullName
     End Function
 
     Private Function IsAccountSpouseAccount(ByVal IncomeSourceAccount As IncomeSourceAccount) As Boolean
-        Dim temp As Boolean = False
-        If IncomeSourceAccount.Owner = Globals.ActiveDocument.Client.SpouseInfo.FullName Then
-            temp = True
-        End If
-        Return temp
+        Return IncomeSourceAccount.Owner = Globals.ActiveDocument.Client.SpouseInfo.FullName
     End Function
 
 
     Private Function ClientAgeAt(ByVal IncomeSourceAccount As IncomeSourceAccount, ByVal TheYear As Integer) As Integer
-        Dim temp As Integer
         ' Age is taken at today's month and day in TheYear, so the result shifts with the date the
         ' report is run. AddYears turns 29 February into the 28th in a year that has none.
-        Dim deathDate As DateTime = Now.Date.AddYears(TheYear - Now.Year)
-        temp = GUIUtil.CalcAgeAt(deathDate, _document.Client.ClientInfo.DOB)
-        Return temp
+        Dim dateInYear As DateTime = Now.Date.AddYears(TheYear - Now.Year)
+        Return GUIUtil.CalcAgeAt(dateInYear, _document.Client.ClientInfo.DOB)
     End Function
 
     Private Function SpouseAgeAt(ByVal IncomeSourceAccount As IncomeSourceAccount, ByVal TheYear As Integer) As Integer
-        Dim temp As Integer
-        Dim deathDate As DateTime = Now.Date.AddYears(TheYear - Now.Year)
-        temp = GUIUtil.CalcAgeAt(deathDate, _document.Client.SpouseInfo.DOB)
-        Return temp
+        Dim dateInYear As DateTime = Now.Date.AddYears(TheYear - Now.Year)
+        Return GUIUtil.CalcAgeAt(dateInYear, _document.Client.SpouseInfo.DOB)
     End Function
 
     Public Property AnnualAmount() As Double

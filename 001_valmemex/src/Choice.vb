@@ -112,7 +112,7 @@ Imports System.Xml.Serialization
             AccountEndYear = 0
             For Each anAcct As Entities.IncomeSourceAccount In Accounts
                 ' 9999 means the account has no end year; one such account ends the scan.
-                If anAcct.EndYear = 9999 Then
+                If anAcct.EndYear = cslib.YearAgeCbo.NO_END_YEAR Then
                     AccountEndYear = anAcct.EndYear
                     Exit For
                 ElseIf anAcct.EndYear > AccountEndYear Then
@@ -122,11 +122,11 @@ Imports System.Xml.Serialization
             ' IFA Accounts are perpetual
             If IFAAccounts.Count > 0 Then
                 ' Any IFA account makes the plan open-ended.
-                AccountEndYear = 9999
+                AccountEndYear = cslib.YearAgeCbo.NO_END_YEAR
             End If
 
             ' If there are no income sources (but something else was added)
-            If (AccountEndYear = 0) OrElse (AccountEndYear = 9999) Then
+            If (AccountEndYear = 0) OrElse (AccountEndYear = cslib.YearAgeCbo.NO_END_YEAR) Then
                 ' An open-ended or empty plan runs MAX_YEARS years from the start year, so
                 ' NumYears is then exactly MAX_YEARS.
                 AccountEndYear = AccountStartYear + MAX_YEARS - 1

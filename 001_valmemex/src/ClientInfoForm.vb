@@ -359,7 +359,6 @@ Public Class ClientInfoForm
     Private Sub MyValidateForm(ByVal sender As System.Object, ByVal ReformatFlag As Boolean)
 
         'Client is Required
-        Dim isAdequate As Boolean = False
         If sender Is txtLastName Then
             'We can not be more strict now because the user will not be able to reformat the
             'text fields until after the initial completion of the text field.
@@ -383,10 +382,10 @@ Public Class ClientInfoForm
 
 
         If sender Is Me.txtDob Then
-            Dim isDOBValid As Boolean = GUIUtil.ValidateDate(sender, Me.ErrorProvider1, ReformatFlag)
+            Dim dobHasError As Boolean = GUIUtil.ValidateDate(sender, Me.ErrorProvider1, ReformatFlag)
 
 
-            If Not isDOBValid Then
+            If Not dobHasError Then
                 If DateTime.Parse(Me.txtDob.Text) >= DateTime.Today Then
                     GUIUtil.SetError(sender, Me.ErrorProvider1, "Future dates are not supported.")
                 ElseIf GUIUtil.CalcAge(DateTime.Parse(Me.txtDob.Text)) < 18 Then
@@ -408,8 +407,8 @@ Public Class ClientInfoForm
 
         'Spouse DOB
         If sender Is Me.txtSDob Then
-            Dim isDOBValid As Boolean = GUIUtil.ValidateDate(sender, Me.ErrorProvider1, ReformatFlag)
-            If Not isDOBValid Then
+            Dim dobHasError As Boolean = GUIUtil.ValidateDate(sender, Me.ErrorProvider1, ReformatFlag)
+            If Not dobHasError Then
                 If DateTime.Parse(Me.txtSDob.Text) >= DateTime.Today Then
                     Me.ErrorProvider1.SetError(sender, "Future dates are not supported.")
                 Else
@@ -425,8 +424,8 @@ Public Class ClientInfoForm
         End If
 
         If sender Is Me.cbRetirementAge Then
-            Dim isRetirementAgeValid As Boolean = GUIUtil.ValidateRetirementAge(sender, Me.ErrorProvider1, ReformatFlag)
-            If Not isRetirementAgeValid Then
+            Dim ageHasError As Boolean = GUIUtil.ValidateRetirementAge(sender, Me.ErrorProvider1, ReformatFlag)
+            If Not ageHasError Then
                 'Update the retirementDate
                 If GUIUtil.isDateStringValid(txtDob.Text) Then
                     ' The picker handler is still attached here, so a changed date raises
@@ -440,8 +439,8 @@ Public Class ClientInfoForm
 
         'Me.cbSRetirementAge
         If sender Is Me.cbSRetirementAge Then
-            Dim isRetirementAgeValid As Boolean = GUIUtil.ValidateRetirementAge(sender, Me.ErrorProvider1, ReformatFlag)
-            If Not isRetirementAgeValid Then
+            Dim ageHasError As Boolean = GUIUtil.ValidateRetirementAge(sender, Me.ErrorProvider1, ReformatFlag)
+            If Not ageHasError Then
                 'Update the retirementDate
                 If GUIUtil.isDateStringValid(txtSDob.Text) Then
                     Me.dtpSRetirementDate.Value = GUIUtil.CalcRetirementDate(CInt(Me.cbSRetirementAge.Text), CDate(txtSDob.Text))
@@ -556,7 +555,7 @@ Public Class ClientInfoForm
     End Sub
 
     Private Sub dtpDateOfBirth_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim isAgeValid As Boolean = GUIUtil.ValidateRetirementAge(cbRetirementAge, Me.ErrorProvider1, True)
+        GUIUtil.ValidateRetirementAge(cbRetirementAge, Me.ErrorProvider1, True)
 
         SetSaveCancelEnabled()
     End Sub

@@ -88,13 +88,12 @@ Public Class GUIUtil
     ''' Date to MM/dd/yyyy
     ''' </summary>
     Public Shared Function Date2FmtDate(ByVal TheDate As Date) As String
-        Dim YesNo As String = ""
         ' Date.MinValue stands for no date and becomes an empty string. The / in the format is the
         ' culture's date separator, so a culture using dots prints MM.dd.yyyy.
         If TheDate <> Date.MinValue Then
             Return TheDate.ToString("MM/dd/yyyy")
         End If
-        Return YesNo
+        Return ""
     End Function
 
     ''' <summary>
@@ -175,8 +174,7 @@ Public Class GUIUtil
     ''' <summary>Double to Currency</summary>
     Public Shared Function Db2Currency(ByVal TheValue As Double) As String
         ' Uses the culture's currency symbol and its default number of decimals.
-        Dim s = TheValue.ToString("C")
-        Return s
+        Return TheValue.ToString("C")
     End Function
 
     ''' <summary>
@@ -187,11 +185,11 @@ Public Class GUIUtil
         ' from a real zero. NumberStyles.Any lets "$1,250.00" parse under en-US, and "(5)" parse
         ' as -5.
         Dim Currency As Double = 0.0
-        Dim iT As String = TheValue.Replace(" ", "")
-        If Not iT = "" Then
+        Dim noSpaces As String = TheValue.Replace(" ", "")
+        If Not noSpaces = "" Then
             Dim currencyStyle As Globalization.NumberStyles = Globalization.NumberStyles.Any
             Try
-                Currency = Convert.ToDouble(Decimal.Parse(iT, currencyStyle))
+                Currency = Convert.ToDouble(Decimal.Parse(noSpaces, currencyStyle))
             Catch ex As Exception
                 'do nothing
             End Try
@@ -211,13 +209,13 @@ Public Class GUIUtil
     ''' </summary>
     Public Shared Function CalcAge(ByVal Dob As DateTime) As Integer
         Dim curDate As DateTime = Now
-        Dim tempDate As Integer = curDate.Year - Dob.Year
+        Dim age As Integer = curDate.Year - Dob.Year
 
         'If we've not yet made it to the birth-month this year, or we have but not to the day yet, knock off a year
         If curDate.Month < Dob.Month Or (curDate.Month = Dob.Month And curDate.Day < Dob.Day) Then
-            tempDate -= 1
+            age -= 1
         End If
-        Return tempDate
+        Return age
     End Function
 
     ''' <summary>
@@ -225,13 +223,13 @@ Public Class GUIUtil
     ''' </summary>
     Public Shared Function CalcAgeAt(ByVal AtThisDate As DateTime, ByVal Dob As DateTime) As Integer
         ' Same rule measured against AtThisDate. A date earlier than Dob gives a negative result.
-        Dim tempDate As Integer = AtThisDate.Year - Dob.Year
+        Dim age As Integer = AtThisDate.Year - Dob.Year
 
         'If we've not yet made it to the birth-month by the year AtThisDate, or we have but not to the day yet, knock off a year
         If AtThisDate.Month < Dob.Month Or (AtThisDate.Month = Dob.Month And AtThisDate.Day < Dob.Day) Then
-            tempDate -= 1
+            age -= 1
         End If
-        Return tempDate
+        Return age
     End Function
 
     ''' <summary>Used by timeline form to figure out when you would retire</summary>
@@ -241,9 +239,7 @@ Public Class GUIUtil
     Public Shared Function CalcRetirementDate(ByVal AtAge As Integer, ByVal Dob As DateTime) As DateTime
         ' AddYears keeps month and day, but 29 Feb moves to 28 Feb when the target year is not
         ' leap. Results past year 9999 throw.
-        Dim RetirementDate As DateTime = Dob
-        RetirementDate = RetirementDate.AddYears(AtAge)
-        Return RetirementDate
+        Return Dob.AddYears(AtAge)
     End Function
 
 #End Region
@@ -528,10 +524,10 @@ Public Class GUIUtil
                            ErrorProvider As ErrorProvider,
                            ReformatFlag As Boolean) As Boolean
         Dim ErrorDetected As Boolean = False
-        Dim LowerCaseString As String = TheComboBox.Text
+        Dim TheText As String = TheComboBox.Text
         ' Only the first letter counts, so "nope" becomes No and "yellow" becomes Yes. Empty text
         ' is an error.
-        If LowerCaseString.ToLower.StartsWith("y") Then
+        If TheText.ToLower.StartsWith("y") Then
             'The value will be changed to 'Yes'
             If ReformatFlag Then
                 TheComboBox.Text = "Yes"
@@ -543,7 +539,7 @@ Public Class GUIUtil
             If ErrorProvider IsNot Nothing Then
                 ErrorProvider.SetError(TheComboBox, Nothing)
             End If
-        ElseIf LowerCaseString.ToLower.StartsWith("n") Then
+        ElseIf TheText.ToLower.StartsWith("n") Then
             'The value will be changed to 'No'
             If ReformatFlag Then
                 TheComboBox.Text = "No"
@@ -661,8 +657,7 @@ Public Class GUIUtil
     Public Shared Function AnyErrorsOnForm(ByVal TheForm As Control,
                                   ByVal TheErrorProvider As ErrorProvider) As Boolean
         Dim ErrorsFound As Boolean = False
-        Dim ErrorCount As Integer = 0
-        ErrorCount = NumErrorsOnForm(TheForm, TheErrorProvider)
+        Dim ErrorCount As Integer = NumErrorsOnForm(TheForm, TheErrorProvider)
         If ErrorCount > 0 Then
             ErrorsFound = True
         End If
@@ -672,23 +667,23 @@ Public Class GUIUtil
     ''' <summary>Count number of errors on form</summary>
     Public Shared Function NumErrorsOnForm(ByVal TheForm As Control,
                                   ByVal TheErrorProvider As ErrorProvider) As Integer
-        Dim TheSubForm As Control
+        Dim ChildControl As Control
 
         Dim NumErrors As Integer = 0
 
         'TheForm
-        For Each TheSubForm In TheForm.Controls
+        For Each ChildControl In TheForm.Controls
             ' Mono's ErrorProvider adds an icon window beside each control it is asked about;
             ' asking about that window would add another, without end.
-            If TheSubForm.GetType().DeclaringType Is GetType(ErrorProvider) Then Continue For
+            If ChildControl.GetType().DeclaringType Is GetType(ErrorProvider) Then Continue For
             ' A control with children is searched instead of checked, so an error set on a panel
             ' or group box itself is not counted. TheErrorProvider must not be Nothing here.
             ' An empty tab page is searched too: Mono cannot put an icon window in a tab control.
-            If TheSubForm.HasChildren OrElse TypeOf TheSubForm Is TabPage Then
-                NumErrors = NumErrors + NumErrorsOnForm(TheSubForm, TheErrorProvider)
+            If ChildControl.HasChildren OrElse TypeOf ChildControl Is TabPage Then
+                NumErrors = NumErrors + NumErrorsOnForm(ChildControl, TheErrorProvider)
             Else
                 ' Len of Nothing is 0, so a control with no error text counts as clean.
-                If Len(TheErrorProvider.GetError(TheSubForm)) > 0 Then
+                If Len(TheErrorProvider.GetError(ChildControl)) > 0 Then
                     NumErrors = NumErrors + 1
                 End If
             End If
@@ -713,8 +708,7 @@ Public Class GUIUtil
     Public Shared Function AnyErrorsOnForm(ByVal TheForm As Form,
                                   ByVal TheErrorProvider As ErrorProvider) As Boolean
         Dim ErrorsFound As Boolean = False
-        Dim ErrorCount As Integer = 0
-        ErrorCount = NumErrorsOnForm(TheForm, TheErrorProvider)
+        Dim ErrorCount As Integer = NumErrorsOnForm(TheForm, TheErrorProvider)
         If ErrorCount > 0 Then
             ErrorsFound = True
         End If
@@ -757,16 +751,14 @@ Public Class GUIUtil
     ''' </summary>
     Public Shared Function ClientNameToFilename(ByVal ClientName As String) As String
         ' Returns the name unchanged.
-        Dim strFilename As String = ClientName
-        Return strFilename
+        Return ClientName
     End Function
 
     ''' <summary>
     ''' Display the Client name, not the file name
     ''' </summary>
     Public Shared Function FilenameToClientName(ByVal Filename As String) As String
-        Dim ClientName As String = Filename
-        Return ClientName
+        Return Filename
     End Function
 
     Public Shared Sub CreateDirIfNecessary(ByVal TheDirPath As String)

@@ -615,8 +615,8 @@ Public Class IncomeSourcesForm
 
         ' fill repopulates the year lists, so the current years are kept here and restored
         ' afterwards.
-        Dim som1 As Integer = cbStartYear.Year
-        Dim eom1 As Integer = cbEndYear.Year
+        Dim savedStartYear As Integer = cbStartYear.Year
+        Dim savedEndYear As Integer = cbEndYear.Year
 
         If cbOwner.Text <> "" AndAlso cbOwner.Text = _document.Client.SpouseInfo.FullName Then
             cbStartYear.fill(MyNow.Year, _document.Client.SpouseInfo.Age, Globals.MAX_YEARS, False)
@@ -628,11 +628,11 @@ Public Class IncomeSourcesForm
         ' A year outside the new range throws. The exception is ignored, and the combo keeps
         ' whatever fill selected.
         Try
-            cbStartYear.Year = som1
+            cbStartYear.Year = savedStartYear
         Catch ex As Exception
         End Try
         Try
-            cbEndYear.Year = eom1
+            cbEndYear.Year = savedEndYear
         Catch ex As Exception
         End Try
 

@@ -33,7 +33,6 @@ Public Class SerializableDictionary(Of TKey, TValue)
         Dim valueSerializer As New XmlSerializer(GetType(TValue))
 
         Dim K As TKey
-        Dim V As TValue
 
         For Each K In Me.Keys
             writer.WriteStartElement("item")
@@ -41,8 +40,7 @@ Public Class SerializableDictionary(Of TKey, TValue)
             keySerializer.Serialize(writer, K)
             writer.WriteEndElement()
             writer.WriteStartElement("value")
-            V = Me(K)
-            valueSerializer.Serialize(writer, V)
+            valueSerializer.Serialize(writer, Me(K))
             writer.WriteEndElement()
             writer.WriteEndElement()
         Next K

@@ -27,7 +27,7 @@ Namespace Entities
             Owner = ""
             Source = ""
             Me.StartYear = StartYear
-            EndYear = 9999
+            EndYear = cslib.YearAgeCbo.NO_END_YEAR
             IncomeForLifeComment = ""
         End Sub
 

@@ -422,8 +422,7 @@ Public Class MySettings
             Dim sBase As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             ' This is always Documents\RetireNow, whatever Doc_Path holds; the database and
             ' the migration folder are placed from here.
-            Dim sResult As String = Path.Combine(sBase, "RetireNow")
-            Return sResult
+            Return Path.Combine(sBase, "RetireNow")
         End Get
         Set(value As String)
             Throw New Exception("ERROR: You can't set the DefaultDocPath property")
@@ -442,8 +441,7 @@ Public Class MySettings
         Get
             ' The directory of the AppDomain configuration file, with no trailing backslash.
             Dim settingsFilename As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
-            Dim retUserSettingsPath As String = Path.GetDirectoryName(settingsFilename)
-            Return retUserSettingsPath
+            Return Path.GetDirectoryName(settingsFilename)
         End Get
     End Property
 
@@ -598,8 +596,7 @@ Public Class MySettings
                 My.Settings.Save()
             End If
 
-            Dim retCurrentAppColorsPath As String = My.Settings.CurrentAppColorsPath
-            Return retCurrentAppColorsPath
+            Return My.Settings.CurrentAppColorsPath
         End Get
         Set(value As String)
             My.Settings.CurrentAppColorsPath = value
@@ -610,8 +607,7 @@ Public Class MySettings
 
     Public Shared Property DebugEnabled() As Boolean
         Get
-            Dim retDebug As Boolean = My.Settings.DebugEnabled
-            Return retDebug
+            Return My.Settings.DebugEnabled
         End Get
         Set(ByVal value As Boolean)
             My.Settings.DebugEnabled = value
@@ -621,8 +617,7 @@ Public Class MySettings
 
     Public Shared Property DebugFilename() As String
         Get
-            Dim retDebugFilename As String = My.Settings.DebugFilename
-            Return retDebugFilename
+            Return My.Settings.DebugFilename
         End Get
         Set(ByVal value As String)
             My.Settings.DebugFilename = value

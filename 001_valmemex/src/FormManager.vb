@@ -71,16 +71,16 @@ Public Class FormManager
     End Sub
 
     Public Sub RegisterTabControl(ByVal TabControl As System.Windows.Forms.TabControl)
-        _TabControl = TabControl
+        _tabControl = TabControl
     End Sub
 
     Public Sub SwitchToOptions()
-        If _OptionsForm Is Nothing Then
+        If _optionsForm Is Nothing Then
             RemeberResizeValues = False
-            _OptionsForm = New OptionsForm
+            _optionsForm = New OptionsForm
             SetScreenLocAndSize(_optionsForm)
         End If
-        hideCurrentFormThenShow(_OptionsForm)
+        hideCurrentFormThenShow(_optionsForm)
     End Sub
 
     ''' <summary>
@@ -88,24 +88,24 @@ Public Class FormManager
     ''' next Switch call builds fresh ones. ClosingDocumentFlag is True only while these closes run.
     ''' </summary>
     Public Sub SwitchToMainForm()
-        hideCurrentFormThenShow(_MainForm)
+        hideCurrentFormThenShow(_mainForm)
         CurTabIndex = 0
         ClosingDocumentFlag = True
-        If _ClientForm IsNot Nothing Then
-            _ClientForm.Close()
-            _ClientForm = Nothing
+        If _clientForm IsNot Nothing Then
+            _clientForm.Close()
+            _clientForm = Nothing
         End If
-        If _IncomeSourcesForm IsNot Nothing Then
-            _IncomeSourcesForm.Close()
-            _IncomeSourcesForm = Nothing
+        If _incomeSourcesForm IsNot Nothing Then
+            _incomeSourcesForm.Close()
+            _incomeSourcesForm = Nothing
         End If
         If _IFAAccountForm IsNot Nothing Then
             _IFAAccountForm.Close()
             _IFAAccountForm = Nothing
         End If
-        If _IncomeForLife IsNot Nothing Then
-            _IncomeForLife.Close()
-            _IncomeForLife = Nothing
+        If _incomeForLife IsNot Nothing Then
+            _incomeForLife.Close()
+            _incomeForLife = Nothing
         End If
         If _BrokerDealerDisclosureForm IsNot Nothing Then
             _BrokerDealerDisclosureForm.Close()
@@ -122,24 +122,24 @@ Public Class FormManager
     ''' An existing client form is reused and only its Client is swapped.
     ''' </summary>
     Public Sub SwitchToClientInfo(ByVal TheClientInfo As valmemex.Entities.Client)
-        If _ClientForm Is Nothing Then
+        If _clientForm Is Nothing Then
             RemeberResizeValues = False
-            _ClientForm = New ClientInfoForm(TheClientInfo)
-            SetScreenLocAndSize(_ClientForm)
+            _clientForm = New ClientInfoForm(TheClientInfo)
+            SetScreenLocAndSize(_clientForm)
         Else
-            _ClientForm.Client = TheClientInfo
+            _clientForm.Client = TheClientInfo
         End If
-        hideCurrentFormThenShow(_ClientForm)
+        hideCurrentFormThenShow(_clientForm)
     End Sub
 
     Public Sub SwitchToIncomeSources()
-        If _IncomeSourcesForm Is Nothing Then
+        If _incomeSourcesForm Is Nothing Then
             RemeberResizeValues = False
-            _IncomeSourcesForm = New IncomeSourcesForm()
-            SetScreenLocAndSize(_IncomeSourcesForm)
+            _incomeSourcesForm = New IncomeSourcesForm()
+            SetScreenLocAndSize(_incomeSourcesForm)
         End If
 
-        hideCurrentFormThenShow(_IncomeSourcesForm)
+        hideCurrentFormThenShow(_incomeSourcesForm)
     End Sub
 
     ''' <summary>
@@ -157,14 +157,14 @@ Public Class FormManager
     End Sub
 
     Public Sub SwitchToIncomeForLife()
-        If _IncomeForLife Is Nothing Then
+        If _incomeForLife Is Nothing Then
             RemeberResizeValues = False
-            _IncomeForLife = New IncomeForLifeForm
-            SetScreenLocAndSize(_IncomeForLife)
+            _incomeForLife = New IncomeForLifeForm
+            SetScreenLocAndSize(_incomeForLife)
         End If
         ' This runs on every switch, whether the form is new or reused.
         _incomeForLife.ChangeDocument()
-        hideCurrentFormThenShow(_IncomeForLife)
+        hideCurrentFormThenShow(_incomeForLife)
     End Sub
     Public Sub SwitchToBrokerDealerDisclosureForm()
         If _BrokerDealerDisclosureForm Is Nothing Then
@@ -306,16 +306,15 @@ Module Globals
     End Property
 
     Public Function IsRunningInVisualStudio() As Boolean
-        Dim m As String = Process.GetCurrentProcess().ProcessName
+        Dim processName As String = Process.GetCurrentProcess().ProcessName
         ' Covers both running the IDE process itself and the .vshost hosting process used when
         ' debugging.
-        Dim result As Boolean = (m = "devenv") Or m.Contains(".vshost")
-        Return result
+        Return (processName = "devenv") Or processName.Contains(".vshost")
     End Function
 
     Public Function GetRetireNowLogoPath() As String
-        Dim imageDirectory As String = MySettings.InstallDir
-        Dim fullpath As String = imageDirectory & "\Images\" & My.Settings.IncomeForLifeReportLogoFilename
+        Dim installDir As String = MySettings.InstallDir
+        Dim fullpath As String = installDir & "\Images\" & My.Settings.IncomeForLifeReportLogoFilename
         Return fullpath
     End Function
 
@@ -328,8 +327,7 @@ Module Globals
     Public Function GetClientNameAsFilename() As String
         ' Throws NullReferenceException when no ActiveDocument is set.
         Dim aName As String = valmemex.Globals.ActiveDocument.Client.ClientInfo.FullName
-        Dim retVal As String = GUIUtil.ClientNameToFilename(aName)
-        Return retVal
+        Return GUIUtil.ClientNameToFilename(aName)
     End Function
     Private _CurTabIndex As Integer
     Public Property CurTabIndex() As Integer
@@ -401,13 +399,11 @@ Module Globals
     End Property
 
     Public Function GetVersionFormattedForUser() As String
-        Dim retVal As String = My.Settings.SoftwareVersion
-        Return retVal
+        Return My.Settings.SoftwareVersion
     End Function
 
     Public Function GetAssemblyVersion() As String
-        Dim retVal As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
-        Return retVal
+        Return System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
     End Function
 
     ' Returns gridLayout.xml file in Resource folder
@@ -423,16 +419,16 @@ Module Globals
     End Function
 
     Public Function GetIncomeForLifeReportTemplate() As String
-        Dim reportsDir As String = MySettings.InstallDir
-        Dim fullpath As String = reportsDir & "\Reports\" & My.Settings.IncomeForLifeTemplate
+        Dim installDir As String = MySettings.InstallDir
+        Dim fullpath As String = installDir & "\Reports\" & My.Settings.IncomeForLifeTemplate
         If Not System.IO.File.Exists(fullpath) Then
             Throw New Exception("Missing Income for Life Template.  Expected at [" & fullpath & "]")
         End If
         Return fullpath
     End Function
     Public Function GetEulaFilePath() As String
-        Dim docsdir As String = MySettings.InstallDir
-        Dim fullpath As String = docsdir & "\Docs\" & My.Settings.EulaFilename
+        Dim installDir As String = MySettings.InstallDir
+        Dim fullpath As String = installDir & "\Docs\" & My.Settings.EulaFilename
         Return fullpath
     End Function
 

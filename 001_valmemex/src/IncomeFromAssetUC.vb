@@ -231,13 +231,13 @@ Public Class IncomeFromAssetUC
         End If
 
         If (sender Is cbBonusPct) Then
-            bError = GUIUtil.ValidatePct2(CType(sender, ComboBox), ErrorProvider1, ReformatFlag, 0, MaxBonusPct100)
+            bError = GUIUtil.ValidatePct2(cbBonusPct, ErrorProvider1, ReformatFlag, 0, MaxBonusPct100)
         End If
         If (sender Is cbPayoutPct) Then
-            bError = GUIUtil.ValidatePct2(CType(sender, ComboBox), ErrorProvider1, ReformatFlag, 0, MaxPayoutPct100)
+            bError = GUIUtil.ValidatePct2(cbPayoutPct, ErrorProvider1, ReformatFlag, 0, MaxPayoutPct100)
         End If
         If (sender Is cbCOLAPct) Then
-            bError = GUIUtil.ValidatePct2(CType(sender, ComboBox), ErrorProvider1, ReformatFlag, 0, MaxCOLAPct100)
+            bError = GUIUtil.ValidatePct2(cbCOLAPct, ErrorProvider1, ReformatFlag, 0, MaxCOLAPct100)
         End If
 
 
@@ -257,10 +257,10 @@ Public Class IncomeFromAssetUC
         End If
         ' Though the drop-down only allows 25%, 50% , 75% select from list or enter 1-999
         If (sender Is cbSurvivorshipPct) Then
-            bError = ValidatePct(CType(sender, ComboBox), ErrorProvider1, ReformatFlag)
+            bError = ValidatePct(cbSurvivorshipPct, ErrorProvider1, ReformatFlag)
         End If
         If (sender Is cbRollUpPct) Then
-            bError = ValidatePct2(CType(sender, ComboBox), ErrorProvider1, ReformatFlag, 0, MaxRollupPct100)
+            bError = ValidatePct2(cbRollUpPct, ErrorProvider1, ReformatFlag, 0, MaxRollupPct100)
         End If
 
         If ((sender Is cbRollUpHow) Or
@@ -542,7 +542,7 @@ Public Class IncomeFromAssetUC
         ' %, survivorship and COLA do not feed it.
         Try
             ' don't need to validate
-            Dim dIncomeAssetPayout As Double = IFAAccount.CalcIncomeRiderAmount(
+            Dim dIncomeRiderAmount As Double = IFAAccount.CalcIncomeRiderAmount(
                     Currency2Db(txtDeposit.Text),
                     YesNo2Db(cbBonus.Text),
                     Pct2Db(cbBonusPct.Text),
@@ -550,7 +550,7 @@ Public Class IncomeFromAssetUC
                     Pct2Db(cbRollUpPct.Text),
                     cbRollUpHow.Text)
             ' always display in currency format
-            lblIncomeRiderValue.Text = Db2Currency(dIncomeAssetPayout)
+            lblIncomeRiderValue.Text = Db2Currency(dIncomeRiderAmount)
         Catch ex As Exception
             ' If any value fails to convert, the deposit text is shown as it stands.
             lblIncomeRiderValue.Text = txtDeposit.Text

@@ -315,7 +315,7 @@ Public Class IncomeFromAssetsForm
             .Cells(0).Value = Me._selectedIfaAcct.Owner
             .Cells(1).Value = Me._selectedIfaAcct.Source
             .Cells(2).Value = Me._selectedIfaAcct.IncomeRiderAmount
-            .Cells(3).Value = Me._selectedIfaAcct.IFAAccount_ID
+            .Cells(IFA_ACCT_ID_COL_IDX).Value = Me._selectedIfaAcct.IFAAccount_ID
         End With
 
         Globals.ActiveDocument.Save()
@@ -360,7 +360,7 @@ Public Class IncomeFromAssetsForm
                     .Cells(0).Value = ifaAcct.Owner
                     .Cells(1).Value = ifaAcct.Source
                     .Cells(2).Value = ifaAcct.IncomeRiderAmount
-                    .Cells(3).Value = ifaAcct.IFAAccount_ID
+                    .Cells(IFA_ACCT_ID_COL_IDX).Value = ifaAcct.IFAAccount_ID
                 End With
             End If
 
@@ -396,9 +396,9 @@ Public Class IncomeFromAssetsForm
 
     End Sub
 
-    Private Sub DisplayAccount(ByVal DisplayAccount As valmemex.Entities.IFAAccount)
-        Dim nextAcctId As Long
-        If DisplayAccount Is Nothing Then
+    Private Sub DisplayAccount(ByVal acct As valmemex.Entities.IFAAccount)
+        Dim rowAcctId As Long
+        If acct Is Nothing Then
             Me._selectedIfaAcct = Nothing
             Me._selectedDgvIdx = -1
             Me._selectedIfaAcctUC.Visible = False
@@ -415,11 +415,11 @@ Public Class IncomeFromAssetsForm
             For ix As Integer = 0 To Me.dgvAccountList.Rows.Count - 1
                 ' Column IFA_ACCT_ID_COL_IDX is read back as text and parsed, so every row must
                 ' hold a value Long.Parse accepts.
-                nextAcctId = Long.Parse(CStr(Me.dgvAccountList.Rows(ix).Cells(IFA_ACCT_ID_COL_IDX).Value))
+                rowAcctId = Long.Parse(CStr(Me.dgvAccountList.Rows(ix).Cells(IFA_ACCT_ID_COL_IDX).Value))
                 ' The match is against _selectedIfaAcct, so callers must set it before calling. If
                 ' several rows carry the same ID, the first one is selected.
-                If nextAcctId = Me._selectedIfaAcct.IFAAccount_ID Then
-                    Me._selectedIfaAcct = DisplayAccount
+                If rowAcctId = Me._selectedIfaAcct.IFAAccount_ID Then
+                    Me._selectedIfaAcct = acct
                     Me._selectedDgvIdx = ix
                     Me.dgvAccountList.ClearSelection()     ' Mono keeps the other rows selected despite MultiSelect = False
                     Me.dgvAccountList.Rows(ix).Selected = True
@@ -507,7 +507,7 @@ Public Class IncomeFromAssetsForm
     End Sub
 
     ' Form goes from inactive to (re)active
-    Private Sub IncomeFromAssetsForm2_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub IncomeFromAssetsForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If Me.TabControl1.SelectedIndex <> 2 Then
             Me.TabControl1.SelectedIndex = 2
         End If

@@ -80,34 +80,34 @@ Public Class StyleManager
         ' The array is sized as band 0's column count times the top-level row count. Every row
         ' must therefore have exactly that many cells. More cells overflow the array, and fewer
         ' leave trailing Nothing entries.
-        Dim collLength = grid.DisplayLayout.Bands(0).Columns.Count * grid.Rows.Count
-        Dim colls(collLength - 1) As UltraGridCell
+        Dim cellCount = grid.DisplayLayout.Bands(0).Columns.Count * grid.Rows.Count
+        Dim cells(cellCount - 1) As UltraGridCell
         Dim i As Integer = 0
 
         For Each row In grid.Rows()
             For Each cell In row.Cells
-                colls(i) = cell
+                cells(i) = cell
                 i += 1
             Next
         Next
 
-        GetAllCellsFromGrid = colls
+        GetAllCellsFromGrid = cells
 
     End Function
 
     Public Shared Function GetStylesFromString(ByVal s As String) As Dictionary(Of String, Object)
         Dim styles As New Dictionary(Of String, Object)
-        Dim aArray = s.Split(New Char() {";"c})
+        Dim segments = s.Split(New Char() {";"c})
 
         ' The last segment counts too, so "color:red;font-size:12pt" yields both; after a final
         ' ';' it is empty and skipped.
-        For i = 0 To aArray.Length - 1
+        For i = 0 To segments.Length - 1
             ' Empty segments, such as those between ";;", are skipped.
-            If aArray(i).Length > 0 Then
-                Dim tmp = aArray(i).Split(New Char() {":"c})
-                ' A segment without ':' fails here on tmp(1). Only the text between the first and
+            If segments(i).Length > 0 Then
+                Dim keyValue = segments(i).Split(New Char() {":"c})
+                ' A segment without ':' fails here on keyValue(1). Only the text between the first and
                 ' second ':' becomes the value. A repeated key makes Dictionary.Add throw.
-                styles.Add(tmp(0).Trim(), tmp(1).Trim())
+                styles.Add(keyValue(0).Trim(), keyValue(1).Trim())
             End If
         Next
         Return styles
@@ -177,13 +177,13 @@ Public Class StyleManager
     End Function
 
     Public Shared Function GetAllHeadersFromGrid(ByVal ultraGrid As UltraGrid) As ColumnHeader()
-        Dim collLength = ultraGrid.DisplayLayout.Bands(0).Columns.Count
+        Dim colCount = ultraGrid.DisplayLayout.Bands(0).Columns.Count
 
-        Dim colls(collLength - 1) As ColumnHeader
-        For i As Integer = 0 To collLength - 1
-            colls(i) = ultraGrid.DisplayLayout.Bands(0).Columns(i).Header
+        Dim headers(colCount - 1) As ColumnHeader
+        For i As Integer = 0 To colCount - 1
+            headers(i) = ultraGrid.DisplayLayout.Bands(0).Columns(i).Header
         Next
-        GetAllHeadersFromGrid = colls
+        GetAllHeadersFromGrid = headers
     End Function
 
     Public Shared Function GetStyleInfoFromHeader(ByVal gridHeader As Infragistics.Win.UltraWinGrid.ColumnHeader) As StyleInfo

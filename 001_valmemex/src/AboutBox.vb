@@ -4,7 +4,7 @@ Public NotInheritable Class AboutBox
     ''' Runs once on load. The version goes into both the title bar and the text, and both licence
     ''' objects are also written to the log.
     ''' </summary>
-    Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AboutBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim reginfo As cslib.Auth.RegistrationInfo = AuthVb.AuthHelper.GetRegistrationInfo()
         Dim authinfo As cslib.Auth.AuthInfo = AuthVb.AuthHelper.GetAuthInfo()
         Me.Text = "About Retire Now Software Version " & GetVersionFormattedForUser()

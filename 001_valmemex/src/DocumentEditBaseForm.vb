@@ -86,11 +86,9 @@ Public Class DocumentEditBaseForm
     ''' a client with ClientInfo loaded.
     ''' </summary>
     Private Function HaveAllDataNeededForIncomeForLife() As Boolean
-        Dim doc As Entities.DocWithChoices
         Dim bOK As Boolean = False
 
-        doc = ActiveDocument
-        If doc.Client.ClientInfo.DOB IsNot Nothing Then
+        If ActiveDocument.Client.ClientInfo.DOB IsNot Nothing Then
             bOK = True
         End If
 
@@ -138,8 +136,8 @@ Public Class DocumentEditBaseForm
 
     End Sub
 
-    Public Sub SetFormTitle(ByVal ToName As String)
-        Me.Text = ToName
+    Public Sub SetFormTitle(ByVal title As String)
+        Me.Text = title
     End Sub
 
   

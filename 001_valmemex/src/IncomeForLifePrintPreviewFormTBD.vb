@@ -62,13 +62,11 @@ Public Class IncomeForLifePrintPreviewFormTBD
         dt = dataSrc.Tables(0)
 
         '*************** First deal with the column headers ****************
-        Dim headerRow As XmlNode = DirectCast(doc.GetElementsByTagName("TablixRows").Item(0), XmlElement).GetElementsByTagName("TablixCells").Item(0)
-        node = Nothing
-        nodetoRemove = Nothing
+        Dim parentNode As XmlNode = DirectCast(doc.GetElementsByTagName("TablixRows").Item(0), XmlElement).GetElementsByTagName("TablixCells").Item(0)
         Dim index As Int16 = 0
         Do
             If dt.Columns.Count - 1 >= index Then
-                node = headerRow.ChildNodes.Item(index)
+                node = parentNode.ChildNodes.Item(index)
                 DirectCast(node, XmlElement).GetElementsByTagName("Value").Item(0).InnerText = dt.Columns.Item(index).Caption
             End If
             index += 1
@@ -76,47 +74,47 @@ Public Class IncomeForLifePrintPreviewFormTBD
 
         'Also remove any extra columns
         For index = 19 To dt.Columns.Count Step -1
-            nodetoRemove = DirectCast(headerRow.ChildNodes.Item(index), XmlElement)
-            headerRow.RemoveChild(nodetoRemove)
+            nodetoRemove = DirectCast(parentNode.ChildNodes.Item(index), XmlElement)
+            parentNode.RemoveChild(nodetoRemove)
         Next
 
         '*************** now the same for the data table
-        headerRow = doc.GetElementsByTagName("TablixColumns").Item(0)
+        parentNode = doc.GetElementsByTagName("TablixColumns").Item(0)
         For index = 19 To dt.Columns.Count Step -1
-            nodetoRemove = DirectCast(headerRow.ChildNodes.Item(index), XmlElement)
-            DirectCast(headerRow, XmlElement).RemoveChild(nodetoRemove)
+            nodetoRemove = DirectCast(parentNode.ChildNodes.Item(index), XmlElement)
+            parentNode.RemoveChild(nodetoRemove)
 
         Next
 
-        headerRow = doc.GetElementsByTagName("DataSets").Item(0)
+        parentNode = doc.GetElementsByTagName("DataSets").Item(0)
         For index = 19 To dt.Columns.Count Step -1
-            nodetoRemove = DirectCast(headerRow.ChildNodes.Item(0).ChildNodes.Item(0), XmlElement).ChildNodes.Item(index)
-            DirectCast(headerRow.ChildNodes.Item(0).ChildNodes.Item(0), XmlElement).RemoveChild(nodetoRemove)
+            nodetoRemove = DirectCast(parentNode.ChildNodes.Item(0).ChildNodes.Item(0), XmlElement).ChildNodes.Item(index)
+            DirectCast(parentNode.ChildNodes.Item(0).ChildNodes.Item(0), XmlElement).RemoveChild(nodetoRemove)
         Next
 
         '********************* Do the same for the Body 
-        headerRow = DirectCast(doc.GetElementsByTagName("TablixRows").Item(0), XmlElement).GetElementsByTagName("TablixCells").Item(1)
+        parentNode = DirectCast(doc.GetElementsByTagName("TablixRows").Item(0), XmlElement).GetElementsByTagName("TablixCells").Item(1)
         For index = 19 To dt.Columns.Count Step -1
-            nodetoRemove = DirectCast(headerRow.ChildNodes.Item(index), XmlElement)
-            headerRow.RemoveChild(nodetoRemove)
+            nodetoRemove = DirectCast(parentNode.ChildNodes.Item(index), XmlElement)
+            parentNode.RemoveChild(nodetoRemove)
         Next
 
         '********************and, finally, the last of this data ...
-        headerRow = DirectCast(doc.GetElementsByTagName("TablixColumnHierarchy").Item(0), XmlElement).GetElementsByTagName("TablixMembers").Item(0)
+        parentNode = DirectCast(doc.GetElementsByTagName("TablixColumnHierarchy").Item(0), XmlElement).GetElementsByTagName("TablixMembers").Item(0)
         For index = 19 To dt.Columns.Count Step -1
-            nodetoRemove = DirectCast(headerRow.ChildNodes.Item(index), XmlElement)
-            headerRow.RemoveChild(nodetoRemove)
+            nodetoRemove = DirectCast(parentNode.ChildNodes.Item(index), XmlElement)
+            parentNode.RemoveChild(nodetoRemove)
         Next
 
         '********* finally, set the width of the table itself
-        Dim TmpNode As XmlElement
+        Dim TmpNode As XmlNode
 
         ' Child positions 3 and 5 are fixed by the template layout. The width is one inch per
         ' column, so 12 columns gives 12in.
-        TmpNode = DirectCast(doc.GetElementsByTagName("Report").Item(0), XmlElement)
+        TmpNode = doc.GetElementsByTagName("Report").Item(0)
         TmpNode.ChildNodes.Item(3).InnerText = dt.Columns.Count & "in"
 
-        TmpNode = DirectCast(doc.GetElementsByTagName("Tablix").Item(0), XmlElement)
+        TmpNode = doc.GetElementsByTagName("Tablix").Item(0)
         TmpNode.ChildNodes.Item(5).InnerText = dt.Columns.Count & "in"
 
         doc.Save(rptPath)

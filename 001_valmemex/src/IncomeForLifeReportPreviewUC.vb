@@ -62,12 +62,12 @@ Public Class IncomeForLifeReportPreviewUC
             xCellCol.RemoveChild(xRemCell)
         Next
 
-        ' Removes the columns from the Tablxi Columns section;
+        ' Removes the columns from the Tablix Columns section;
         xCellCol = rptXml.GetElementsByTagName("TablixColumns").Item(0)
         For iIndex As Int16 = nCellCount - 1 To ds.Columns.Count Step -1
 
             xRemCell = CType(xCellCol.ChildNodes.Item(iIndex), XmlElement)
-            CType(xCellCol, XmlElement).RemoveChild(xRemCell)
+            xCellCol.RemoveChild(xRemCell)
         Next
 
         xCellCol = rptXml.GetElementsByTagName("DataSets").Item(0)
@@ -85,7 +85,7 @@ Public Class IncomeForLifeReportPreviewUC
             xCellCol.RemoveChild(xRemCell)
         Next
 
-        ' Removes the columns from the Tablxi Columns section;
+        ' Removes the columns from the Tablix Columns section;
         xCellCol = CType(rptXml.GetElementsByTagName("TablixColumnHierarchy").Item(0), XmlElement).GetElementsByTagName("TablixMembers").Item(0)
         For iIndex As Int16 = nCellCount - 1 To ds.Columns.Count Step -1
 
@@ -94,13 +94,12 @@ Public Class IncomeForLifeReportPreviewUC
             xCellCol.RemoveChild(xRemCell)
         Next
 
-        Dim theLegalWidth As Double = 8.5
-        Dim theLegalLength As Double = 11
+        Dim pageWidth As Double = 8.5
         Dim AllocatedWidthForNameColumn As Double = (1.04)
-        Dim allocatedWidthPerMonthColumn As Double = 0.5 * NumberOfCellsToFix
+        Dim allocatedWidthForFixedColumns As Double = 0.5 * NumberOfCellsToFix
         ' With 2 fixed columns, 8.5 - 1.04 - 1.0 = 6.46in; for 8 columns the other 6 each get 6.46
         ' / 6 = 1.0766, truncated to 1.07in.
-        Dim AvailableWidth As Double = theLegalWidth - AllocatedWidthForNameColumn - allocatedWidthPerMonthColumn
+        Dim AvailableWidth As Double = pageWidth - AllocatedWidthForNameColumn - allocatedWidthForFixedColumns
         Dim individualCellWidth As Double = AvailableWidth / (ds.Columns.Count - NumberOfCellsToFix)
         individualCellWidth = Math.Truncate(individualCellWidth * 100) / 100
 
@@ -108,16 +107,16 @@ Public Class IncomeForLifeReportPreviewUC
         ' child is its width.
         Dim xTableColumns As XmlNode = rptXml.GetElementsByTagName("Tablix").Item(0).ChildNodes.Item(0).ChildNodes.Item(0)
         Dim xColumn As XmlNode
-        Dim xScratch As XmlNode
+        Dim xWidth As XmlNode
 
         For icount As Integer = 0 To xTableColumns.ChildNodes.Count - 1
             xColumn = xTableColumns.ChildNodes.Item(icount)
-            xScratch = xColumn.ChildNodes.Item(0)
+            xWidth = xColumn.ChildNodes.Item(0)
 
             If icount < NumberOfCellsToFix Then
-                xScratch.InnerText = "0.4in"
+                xWidth.InnerText = "0.4in"
             Else
-                xScratch.InnerText = individualCellWidth.ToString(Globalization.CultureInfo.InvariantCulture) & "in"
+                xWidth.InnerText = individualCellWidth.ToString(Globalization.CultureInfo.InvariantCulture) & "in"
             End If
 
         Next

@@ -36,18 +36,17 @@ Public Class MainForm
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
-        Dim DialogResult = OpenFileDialog1.ShowDialog
-        If DialogResult = Windows.Forms.DialogResult.OK Then
+        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             OpenValmemexAppDocument(OpenFileDialog1.FileName)
         End If
     End Sub
 
     Private Sub lstRecentFiles_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstRecentFiles.DoubleClick
-        Dim Filename As String = lstRecentFiles.SelectedItem
+        Dim folderPath As String = lstRecentFiles.SelectedItem
         ' Comparing with Nothing here is also true for an empty string, so neither a missing
         ' selection nor a blank entry is opened.
-        If Filename <> Nothing Then
-            OpenValmemexAppDocument(Filename)
+        If folderPath <> Nothing Then
+            OpenValmemexAppDocument(folderPath)
         End If
     End Sub
 

@@ -77,11 +77,9 @@ Public Class PDFExportPromptDialog
 
         'get the path to the reports folder and ensure filename is available
         Dim fileArray() As String = Directory.GetFiles(reportsDir, "*.pdf")
-        Dim fileName As String
 
         Dim i As Integer
         For i = 0 To fileArray.Length - 1
-            fileName = fileArray(i).Substring(fileArray(i).LastIndexOf("\") + 1, fileArray(i).Length - (fileArray(i).LastIndexOf("\") + 1))
             ' Dropping a lowercase ".pdf" lets both "plan.pdf" and "Plan" match an existing
             ' Plan.pdf, compared without case. Only the extension goes, so a separator is still
             ' refused below.

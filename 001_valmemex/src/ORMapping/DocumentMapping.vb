@@ -9,7 +9,7 @@ Public Class DocumentMapping
         Map(Function(x) x.Owner).Length(50)
         ' This sets a column DEFAULT of 1 in the generated schema, not the property value on new
         ' objects.
-        Map(Function(x) x.DbVersion).Default(CStr(1))
+        Map(Function(x) x.DbVersion).Default("1")
         References(Function(x) x.Client).Cascade.All()
         ' Saving or deleting a Document carries through to both account collections and the
         ' Client.
